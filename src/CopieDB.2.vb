@@ -12,7 +12,7 @@ Partial Public Class CopieDB
         InitializeComponent()
     End Sub
 
-    Private Sub Quitte_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Quitte_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
         '  Arrete + Quitte prog()
         NotifyIcon2.Dispose()
         ' A failure to remove the tray icon is ignored so the exit continues.
@@ -83,7 +83,7 @@ Partial Public Class CopieDB
     End Sub
     ''' <summary>
     ''' A user close is cancelled and the window hidden. The End that follows runs for every close
-    ''' reason, so the process ends here anyway.
+    ''' reason but Application.Exit, whose callers end the process with their own End.
     ''' </summary>
     Public Sub Formexe_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If e.CloseReason = CloseReason.UserClosing Then
@@ -98,7 +98,7 @@ Partial Public Class CopieDB
             Me.Visible = False
             NotifyIcon2.Dispose()
         End If
-        End
+        If e.CloseReason <> CloseReason.ApplicationExitCall Then End
     End Sub
 
     Private Sub NotifyIcon1_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NotifyIcon2.MouseClick
@@ -231,7 +231,7 @@ Partial Public Class CopieDB
         NotifyIcon2.Text = "Contrôle Alarmes Météo"
         NotifyIcon2.Visible = False
     End Sub
-    Private Sub NotifyIcon2_DoubleClick(ByVal Sender As Object, e As System.EventArgs) Handles NotifyIcon2.DoubleClick
+    Private Sub NotifyIcon2_DoubleClick(ByVal Sender As Object, e As System.EventArgs) Handles NotifyIcon2.DoubleClick, MenuItem2.Click
         Me.Activate()
         NotifyIcon2.Visible = False
         Me.Show()

@@ -512,8 +512,7 @@ Partial Public Class CopieDB
             ' Seconds left within the minute, for example 125 gives 125 - 2*60 = 5.
             Dim tmp As Integer = sec - ((sec \ 60) * 60)
             tmp = tmp + 100
-            tmp = tmp.ToString().Substring(1, 2)
-            Return (sec \ 60).ToString & ":" & tmp.ToString
+            Return (sec \ 60).ToString & ":" & tmp.ToString().Substring(1, 2)
         Catch ex As Exception
         End Try
         Return "0"

@@ -53,7 +53,7 @@ Module Module1
    Public L_user As String
    Public L_db As String
    Public L_Alldata As String
-   Public L_minimaxi As String
+   Public L_minimaxi As String = "minimaxi"
    Public I_Latitude As Single
    Public I_Longitude As Single
    Public I_altitude As Integer

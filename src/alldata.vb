@@ -48,7 +48,7 @@ Module alldata
             ff = "ff"
             Dim reponse As MsgBoxResult
             reponse = MsgBox("La table alldata  n'a pas pu être créée !!!" & vbCr & ex.ToString, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Erreur critique")
-            Log(Now.ToString & "La table alldata  n'a pas pu être créée !!!" & vbCr & ex.ToString)
+            log.Log(Now.ToString & "La table alldata  n'a pas pu être créée !!!" & vbCr & ex.ToString)
             Create_Alldata = False
         End Try
     End Function

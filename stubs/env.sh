@@ -1,0 +1,29 @@
+# Sourced by start.sh and tests/run.sh: sets up on this machine what Windows and the station
+# software give the program. MariaDB on 127.0.0.1 stands in for both MySQL servers, with the
+# source database "meteo" (stubs/source.sql) and the target database "meteo_cible".
+STUBS=$(cd "$(dirname "${BASH_SOURCE[0]}")" && pwd)
+export MONO_IOMAP=all ODBCSYSINI=$STUBS MONO_REGISTRY_PATH=$STUBS/registry PATH=$STUBS:$PATH
+export STUBS DB_DIR=${DB_DIR:-/tmp/copiedb-mariadb} DB_PORT=${DB_PORT:-3307}
+DB_USER=meteo DB_PW=meteo
+sql() { mariadb --no-defaults --socket="$DB_DIR/sock" -uroot "$@"; }
+
+# Starts the server once, with its own data folder, and makes the user and both databases.
+start_db() {
+  if ! sql -e "SELECT 1" >/dev/null 2>&1; then
+    mkdir -p "$DB_DIR"
+    [ -d "$DB_DIR/data/mysql" ] || mariadb-install-db --no-defaults --user="$(id -un)" --datadir="$DB_DIR/data" \
+      --lower-case-table-names=1 --auth-root-authentication-method=normal >"$DB_DIR/install.log" 2>&1
+    mariadbd --no-defaults --user="$(id -un)" --datadir="$DB_DIR/data" --socket="$DB_DIR/sock" \
+      --pid-file="$DB_DIR/pid" --log-error="$DB_DIR/error.log" --bind-address=127.0.0.1 --port="$DB_PORT" \
+      --lower-case-table-names=1 --skip-name-resolve >/dev/null 2>&1 &
+    for _ in $(seq 60); do sql -e "SELECT 1" >/dev/null 2>&1 && break; sleep 0.5; done
+  fi
+  sql -e "CREATE DATABASE IF NOT EXISTS meteo; CREATE DATABASE IF NOT EXISTS meteo_cible;
+    CREATE USER IF NOT EXISTS '$DB_USER'@'%' IDENTIFIED BY '$DB_PW'; GRANT ALL ON *.* TO '$DB_USER'@'%';"
+}
+
+# Loads the source tables again and leaves the target database empty.
+reset_db() {
+  sql meteo < "$STUBS/source.sql"
+  sql -e "DROP DATABASE IF EXISTS meteo_cible; CREATE DATABASE meteo_cible;"
+}

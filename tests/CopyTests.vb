@@ -1,0 +1,99 @@
+''' <summary>The connection tests and the copies, against the MariaDB server of stubs/env.sh.</summary>
+Public Class CopyTests
+    Private Shared Sub AllTablesReady(ready As Boolean)
+        GlobalVariables.fin_1 = ready : GlobalVariables.fin_2 = ready : GlobalVariables.fin_3 = ready
+        GlobalVariables.fin_4 = ready : GlobalVariables.fin_5 = ready
+    End Sub
+
+    ''' <summary>New rows in the source, newer than the target's newest, and a change to an older one.</summary>
+    Private Shared Sub NewSourceRows()
+        Sql("meteo", "INSERT INTO data (tstamp, recdateTZ, AMJ) VALUES (1700000900, 202311142328, 20231114);" &
+            "INSERT INTO alldata (tstamp, DateTime, T) VALUES (1700000900, '2023-11-14 22:28:20', 10.7);" &
+            "UPDATE minimaxi SET t_out_maxi = 16.1; UPDATE noaa_jour SET Max_T = 16.1; UPDATE noaa_mois SET Max_T = 30.5;")
+    End Sub
+
+    <Fact>
+    Public Sub TestSourceFindsTheTableAndSavesTheSettings()
+        ResetDatabases()
+        Dim form = FilledForm()
+        Dim seen = Boxes.Count
+        form.Test.PerformClick()
+        Assert.Equal("Connection ok", BoxAfter(seen))
+        Assert.Contains("meteo_cible", File.ReadAllText(COPY_DB.Replace("\", "/")))
+    End Sub
+
+    <Fact>
+    Public Sub TestSourceWithAWrongPasswordSaysTheConnectionFailed()
+        Dim form = FilledForm("mauvais")
+        Dim seen = Boxes.Count
+        form.Test.PerformClick()
+        Assert.StartsWith("Connection KO, paramètres locaux invalides", BoxAfter(seen))
+        Assert.Equal(seen + 1, Boxes.Count)
+        Assert.Contains("Connection KO, paramètres invalides", File.ReadAllText(COPY_LOG.Replace("\", "/")))
+    End Sub
+
+    <Fact>
+    Public Sub TestTargetConnects()
+        Dim form = FilledForm()
+        Dim seen = Boxes.Count
+        form.Dtest.PerformClick()
+        Assert.Equal("Connection ok", BoxAfter(seen))
+    End Sub
+
+    <Fact>
+    Public Sub FirstStartCopiesEveryTableIntoTheEmptyTarget()
+        ResetDatabases()
+        Dim form = FilledForm()
+        AllTablesReady(False)
+        Dim seen = Boxes.Count
+        form.DémarreToolStripMenuItem.PerformClick()
+        Assert.True(WaitFor(Function() GlobalVariables.fin_5, 120), "the copy of noaa_mois did not end")
+        For Each table In Tables
+            Assert.Equal(table & " " & Sql("meteo", "SELECT tstamp FROM " & table & " ORDER BY 1"),
+                         table & " " & Sql("meteo_cible", "SELECT tstamp FROM " & table & " ORDER BY 1"))
+        Next
+        Assert.Equal(Tables.Select(Function(t) "La table " & t & " va être créée"), Boxes.Skip(seen))
+        form.ArrêtToolStripMenuItem.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub StartCopiesOnlyTheNewerRowsAndShowsTheNewest()
+        CopiedDatabases()
+        NewSourceRows()
+        Dim form = FilledForm()
+        AllTablesReady(False)
+        form.DémarreToolStripMenuItem.PerformClick()
+        Assert.Equal({4, 4}, {Count("meteo_cible", "data"), Count("meteo_cible", "alldata")})
+        Assert.Equal("14.8" & vbLf & "16.1", Sql("meteo_cible", "SELECT t_out_maxi FROM minimaxi ORDER BY tstamp"))
+        Assert.Equal("14.8" & vbLf & "16.1", Sql("meteo_cible", "SELECT Max_T FROM noaa_jour ORDER BY Tstamp"))
+        Assert.Equal("29.3" & vbLf & "30.5", Sql("meteo_cible", "SELECT Max_T FROM noaa_mois ORDER BY Tstamp"))
+        Assert.Equal({"1700000900", "1700000900", "1700000900"}, {form.L_LastTS_Data.Text, form.D_LastTS_Data.Text, form.D_LastTS_Alldata.Text})
+        Assert.True(form.Timer1.Enabled)
+        form.ArrêtToolStripMenuItem.PerformClick()
+        Assert.False(form.Timer1.Enabled)
+        Assert.True(form.DémarreToolStripMenuItem.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub TimerRunsATransferTwoSecondsBeforeTheEnd()
+        CopiedDatabases()
+        NewSourceRows()
+        Dim form = FilledForm()
+        AllTablesReady(True)
+        form.Secheure(3)
+        Assert.Equal(3, Count("meteo_cible", "data"))
+        form.Secheure(2)
+        Assert.Equal(4, Count("meteo_cible", "data"))
+    End Sub
+
+    <Fact>
+    Public Sub TimerWaitsWhileAnInitialCopyRuns()
+        CopiedDatabases()
+        NewSourceRows()
+        Dim form = FilledForm()
+        AllTablesReady(True)
+        GlobalVariables.fin_3 = False
+        form.Secheure(2)
+        Assert.Equal(3, Count("meteo_cible", "data"))
+    End Sub
+End Class
