@@ -173,6 +173,7 @@ Partial Public Class CopieDB
             Sauve_ini()
         Catch
         End Try
+        NotifyIcon2.Dispose()
         Application.Exit()
         End
 

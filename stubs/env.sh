@@ -1,11 +1,27 @@
-# Sourced by start.sh and tests/run.sh: sets up on this machine what Windows and the station
-# software give the program. MariaDB on 127.0.0.1 stands in for both MySQL servers, with the
-# source database "meteo" (stubs/source.sql) and the target database "meteo_cible".
+# Sourced by start.sh, tests/run.sh and .ci/run: sets up on this machine what Windows and the
+# station software give the program. MariaDB on 127.0.0.1 stands in for both MySQL servers, with
+# the source database "meteo" (stubs/source.sql) and the target database "meteo_cible".
 STUBS=$(cd "$(dirname "${BASH_SOURCE[0]}")" && pwd)
 export MONO_IOMAP=all ODBCSYSINI=$STUBS MONO_REGISTRY_PATH=$STUBS/registry PATH=$STUBS:$PATH
 export STUBS DB_DIR=${DB_DIR:-/tmp/copiedb-mariadb} DB_PORT=${DB_PORT:-3307}
 DB_USER=meteo DB_PW=meteo
+PACKAGES="mono-complete xvfb xdotool x11-utils openbox wmctrl trayer mariadb-server mariadb-client unixodbc odbc-mariadb"
 sql() { mariadb --no-defaults --socket="$DB_DIR/sock" -uroot "$@"; }
+
+install_packages() {
+  apt-get update -q && DEBIAN_FRONTEND=noninteractive apt-get install -y -q $PACKAGES
+}
+
+# Without a display, starts Xvfb with a window manager and a system tray.
+start_display() {
+  [ -n "$DISPLAY" ] && return
+  export DISPLAY=:99
+  Xvfb $DISPLAY -screen 0 1280x1024x24 >/dev/null 2>&1 &
+  sleep 2
+  openbox >/dev/null 2>&1 &
+  trayer --edge bottom --align right --widthtype pixel --width 100 --height 24 >/dev/null 2>&1 &
+  sleep 1
+}
 
 # Starts the server once, with its own data folder, and makes the user and both databases.
 start_db() {

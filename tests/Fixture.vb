@@ -124,6 +124,7 @@ Module Fixture
         Dim p = Process.Start(info)
         Assert.True(WaitFor(Function() Windows().Except(before).Any(), 60), "the window did not open")
         window = Windows().Except(before).First()
+        Run("xdotool", "windowactivate --sync " & window & " sleep 1")
         Return p
     End Function
 

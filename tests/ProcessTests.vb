@@ -65,13 +65,9 @@ Public Class ProcessTests
         File.Copy(COPY_DB.Replace("\", "/"), Path.Combine(home, "COPY2SQL.DB"))
         form.AutomatiqueToolStripMenuItem.PerformClick()
         form.Sauve_ini()
-        Dim window As Long
-        Using p = StartProgram(home, window)
-            Try
-                Assert.True(WaitFor(Function() Count("meteo_cible", "data") = 4, 60))
-            Finally
-                p.Kill()
-            End Try
-        End Using
+        Assert.True(EndsAfter(home, Sub(window)
+                                        Assert.True(WaitFor(Function() Count("meteo_cible", "data") = 4, 60))
+                                        Run("wmctrl", "-i -c " & window)
+                                    End Sub))
     End Sub
 End Class

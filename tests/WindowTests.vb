@@ -58,7 +58,7 @@ Public Class WindowTests
         form.VisualiseToolStripMenuItem.PerformClick()
         Dim logFile = COPY_LOG.Replace("\", "/")
         Run("sh", "-c ""until pgrep -f 'xmessage -title notepad -file " & logFile & "$' >/dev/null; do sleep 0.2; done""")
-        Run("pkill", "-f xmessage")
+        Run("pkill", "-x xmessage")
     End Sub
 
     <Fact>

@@ -3,26 +3,16 @@
 # MariaDB, builds, runs the xunit tests under Mono, and ends with "N passed, N failed".
 set -e
 cd "$(dirname "$0")/.."
-PACKAGES="mono-complete xvfb xdotool x11-utils openbox wmctrl trayer mariadb-server mariadb-client unixodbc odbc-mariadb"
-for p in $PACKAGES; do
-  dpkg -s "$p" >/dev/null 2>&1 || { apt-get update -q && DEBIAN_FRONTEND=noninteractive apt-get install -y -q $PACKAGES; break; }
-done >&2
-if [ -z "$DISPLAY" ]; then
-  export DISPLAY=:97
-  Xvfb $DISPLAY -screen 0 1280x1024x24 >/dev/null 2>&1 &
-  sleep 2
-  openbox >/dev/null 2>&1 &
-  trayer --edge bottom --align right --widthtype pixel --width 100 --height 24 >/dev/null 2>&1 &
-  sleep 1
-fi
 . stubs/env.sh
+dpkg -s $PACKAGES >/dev/null 2>&1 || install_packages >&2
+start_display
 start_db
 dotnet build tests -nologo -v q
 RUNNER=${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe
 export HOME=$(mktemp -d)
 set +e
-timeout 1200 mono "$RUNNER" tests/bin/Debug/net48/CopieDBNew.Tests.dll -parallel none -noappdomain | tee "$HOME/out.txt"
-summary=$(grep -o 'Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*, Skipped: [0-9]*' "$HOME/out.txt" | tr -dc '0-9,' )
+timeout 600 mono "$RUNNER" tests/bin/Debug/net48/CopieDBNew.Tests.dll -parallel none -noappdomain | tee "$HOME/out.txt"
+summary=$(grep -o 'Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*, Skipped: [0-9]*' "$HOME/out.txt" | tr -dc '0-9,')
 IFS=, read -r total errors failed skipped <<<"$summary"
 echo "$((${total:-0} - ${errors:-0} - ${failed:-0} - ${skipped:-0})) passed, $((${errors:-0} + ${failed:-0})) failed"
 # Mono's Windows Forms can crash the runner at its exit, after the summary: the summary decides.
