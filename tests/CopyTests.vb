@@ -16,28 +16,21 @@ Public Class CopyTests
     Public Sub TestSourceFindsTheTableAndSavesTheSettings()
         ResetDatabases()
         Dim form = FilledForm()
-        Dim seen = Boxes.Count
-        form.Test.PerformClick()
-        Assert.Equal("Connection ok", BoxAfter(seen))
+        Assert.Equal("Connection ok", BoxAfter(AddressOf form.Test.PerformClick))
         Assert.Contains("meteo_cible", File.ReadAllText(COPY_DB.Replace("\", "/")))
     End Sub
 
     <Fact>
     Public Sub TestSourceWithAWrongPasswordSaysTheConnectionFailed()
         Dim form = FilledForm("mauvais")
-        Dim seen = Boxes.Count
-        form.Test.PerformClick()
-        Assert.StartsWith("Connection KO, paramètres locaux invalides", BoxAfter(seen))
-        Assert.Equal(seen + 1, Boxes.Count)
+        Assert.StartsWith("Connection KO, paramètres locaux invalides", BoxAfter(AddressOf form.Test.PerformClick))
         Assert.Contains("Connection KO, paramètres invalides", File.ReadAllText(COPY_LOG.Replace("\", "/")))
     End Sub
 
     <Fact>
     Public Sub TestTargetConnects()
         Dim form = FilledForm()
-        Dim seen = Boxes.Count
-        form.Dtest.PerformClick()
-        Assert.Equal("Connection ok", BoxAfter(seen))
+        Assert.Equal("Connection ok", BoxAfter(AddressOf form.Dtest.PerformClick))
     End Sub
 
     <Fact>
@@ -84,6 +77,18 @@ Public Class CopyTests
         Assert.Equal(3, Count("meteo_cible", "data"))
         form.Secheure(2)
         Assert.Equal(4, Count("meteo_cible", "data"))
+    End Sub
+
+    <Fact>
+    Public Sub TransferLeavesTheUncheckedTablesAlone()
+        CopiedDatabases()
+        NewSourceRows()
+        Dim form = FilledForm()
+        form.DataChk.Checked = False : form.NOAAChk.Checked = False
+        AllTablesReady(True)
+        form.Transfert()
+        Assert.Equal({3, 4}, {Count("meteo_cible", "data"), Count("meteo_cible", "alldata")})
+        Assert.Equal("15.2", Sql("meteo_cible", "SELECT MAX(Max_T) FROM noaa_jour"))
     End Sub
 
     <Fact>

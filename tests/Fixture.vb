@@ -86,8 +86,10 @@ Module Fixture
         Return True
     End Function
 
-    ''' <summary>The text of the newest message box, once one more than the given count is answered.</summary>
-    Function BoxAfter(seen As Integer) As String
+    ''' <summary>Does what a user does and gives the text of the last message box that it opened.</summary>
+    Function BoxAfter(action As Action) As String
+        Dim seen = Boxes.Count
+        action()
         Assert.True(WaitFor(Function() Boxes.Count > seen, 20), "no message box")
         Return Boxes(Boxes.Count - 1)
     End Function

@@ -46,9 +46,7 @@ Public Class WindowTests
     <Fact>
     Public Sub AboutSaysItDoesNotWorkOutsideAnInstalledDeployment()
         Dim form = MainForm()
-        Dim seen = Boxes.Count
-        form.AProposToolStripMenuItem2.PerformClick()
-        Assert.Equal("Ne fonctionne pas en mode debug", BoxAfter(seen))
+        Assert.Equal("Ne fonctionne pas en mode debug", BoxAfter(AddressOf form.AProposToolStripMenuItem2.PerformClick))
     End Sub
 
     <Fact>
