@@ -1,6 +1,7 @@
 #!/bin/bash
-# Installs what is missing, builds and starts the program under Mono with the stand-ins of stubs/: the MariaDB server
-# (source database loaded again, target database emptied), ODBC, the driver list, mysqldump.exe.
+# Installs what is missing, builds and starts the program under Mono with the stand-ins of
+# stubs/: the MariaDB server (source database loaded again, target database emptied), ODBC, the
+# driver list, mysqldump.exe.
 set -e
 cd "$(dirname "$0")"
 . stubs/env.sh
