@@ -5,7 +5,7 @@ Public Class CopyTests
         GlobalVariables.fin_4 = ready : GlobalVariables.fin_5 = ready
     End Sub
 
-    ''' <summary>New rows in the source, newer than the target's newest, and a change to an older one.</summary>
+    ''' <summary>Rows newer than the target's newest in data and alldata, and new values in every row of the others.</summary>
     Private Shared Sub NewSourceRows()
         Sql("meteo", "INSERT INTO data (tstamp, recdateTZ, AMJ) VALUES (1700000900, 202311142328, 20231114);" &
             "INSERT INTO alldata (tstamp, DateTime, T) VALUES (1700000900, '2023-11-14 22:28:20', 10.7);" &

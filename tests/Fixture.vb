@@ -29,8 +29,7 @@ Module Fixture
 
     ''' <summary>The source database as stubs/source.sql makes it, and an empty target.</summary>
     Sub ResetDatabases()
-        Sql("meteo", File.ReadAllText(Path.Combine(Stubs, "source.sql")))
-        Sql("", "DROP DATABASE IF EXISTS meteo_cible; CREATE DATABASE meteo_cible;")
+        Run("bash", "-c "". '" & Stubs & "/env.sh' && reset_db""")
     End Sub
 
     ''' <summary>The source and the target as a finished first copy leaves them.</summary>
