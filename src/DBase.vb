@@ -21,8 +21,7 @@ Module DBase
       End Try
    End Sub
    ''' <summary>
-   ''' Returns True at once if already open. If an earlier failure left db_L as Nothing, the State
-   ''' check throws, the empty Catch swallows it, and a fresh connection is built.
+   ''' Returns True at once if already open; otherwise builds a fresh connection.
    ''' </summary>
    Public Function L_Connexion_DB() As Boolean
       Dim Erreur As System.Exception = Nothing
@@ -50,7 +49,6 @@ Module DBase
          ' not empty.
          log.Log(Now.ToString & "Connection KO, paramètres invalides" & vbCrLf & Strings.Replace(db_L.ConnectionString, ";PWD=" & L_pw & ";", ";PWD=****;") & vbCrLf & ex.ToString)
          Dim Erreur0 As MsgBoxResult = MsgBox("Connection KO, paramètres locaux invalides" & vbCrLf & db_L.ConnectionString & vbCrLf & ex.ToString, MsgBoxStyle.Information, "OK")
-         db_L = Nothing
          Return False
       End Try
    End Function

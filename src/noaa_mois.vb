@@ -280,14 +280,12 @@ Public Module Noaa_mois
                 cmd = New OdbcCommand(Sql, db_D)
                 cmd.ExecuteNonQuery()
 
-                ' Not reached if an earlier step throws.
-                D_DéConnexion_DB()
-
             Catch ex As Exception
             End Try
 
         Finally
             ReadStream.Close()
+            D_DéConnexion_DB()
         End Try
 
     End Sub

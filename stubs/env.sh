@@ -9,13 +9,16 @@ PACKAGES="mono-complete xvfb xdotool x11-utils openbox wmctrl trayer mariadb-ser
 sql() { mariadb --no-defaults --socket="$DB_DIR/sock" -uroot "$@"; }
 
 install_packages() {
-  apt-get update -q && DEBIAN_FRONTEND=noninteractive apt-get install -y -q $PACKAGES
+  # Without ODBCSYSINI, so that the driver package registers itself in /etc, not in stubs/.
+  apt-get update -q && env -u ODBCSYSINI DEBIAN_FRONTEND=noninteractive apt-get install -y -q $PACKAGES
 }
 
-# Without a display, starts Xvfb with a window manager and a system tray.
+# Without a display, uses :99, where it starts Xvfb with a window manager and a system tray if
+# no X server runs there yet.
 start_display() {
   [ -n "$DISPLAY" ] && return
   export DISPLAY=:99
+  xdpyinfo >/dev/null 2>&1 && return
   Xvfb $DISPLAY -screen 0 1280x1024x24 >/dev/null 2>&1 &
   sleep 2
   openbox >/dev/null 2>&1 &

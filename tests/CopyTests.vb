@@ -25,6 +25,8 @@ Public Class CopyTests
         Dim form = FilledForm("mauvais")
         Assert.StartsWith("Connection KO, paramètres locaux invalides", BoxAfter(AddressOf form.Test.PerformClick))
         Assert.Contains("Connection KO, paramètres invalides", File.ReadAllText(COPY_LOG.Replace("\", "/")))
+        form.pw.Text = "meteo"
+        Assert.Equal("Connection ok", BoxAfter(AddressOf form.Test.PerformClick))
     End Sub
 
     <Fact>
@@ -46,6 +48,10 @@ Public Class CopyTests
                          table & " " & Sql("meteo_cible", "SELECT tstamp FROM " & table & " ORDER BY 1"))
         Next
         Assert.Equal(Tables.Select(Function(t) "La table " & t & " va être créée"), Boxes.Skip(seen))
+        ' The timer's next transfer is committed: another connection sees its rows.
+        NewSourceRows()
+        form.Secheure(2)
+        Assert.Equal({4, 4}, {Count("meteo_cible", "data"), Count("meteo_cible", "alldata")})
         form.ArrêtToolStripMenuItem.PerformClick()
     End Sub
 

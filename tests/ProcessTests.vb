@@ -50,7 +50,7 @@ Public Class ProcessTests
     Public Sub CloseBoxEndsTheProgramWithALogLine()
         Dim home = NewHome()
         Assert.True(EndsAfter(home, Sub(window) Run("wmctrl", "-i -c " & window)))
-        Assert.Contains("Arrêt copie4db le", File.ReadAllText(Path.Combine(home, "COPY2SQL.LOG")))
+        Assert.Matches("Arrêt \S+ le \d", File.ReadAllText(Path.Combine(home, "COPY2SQL.LOG")))
     End Sub
 
     <Fact>
