@@ -82,8 +82,9 @@ Partial Public Class CopieDB
         Call MonBouton()
     End Sub
     ''' <summary>
-    ''' A user close is cancelled and the window hidden. The End that follows runs for every close
-    ''' reason but Application.Exit, whose callers end the process with their own End.
+    ''' A user close is cancelled and the window hidden, and the settings are saved as Quitte saves
+    ''' them. The End that follows runs for every close reason but Application.Exit, whose callers
+    ''' end the process with their own End.
     ''' </summary>
     Public Sub Formexe_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If e.CloseReason = CloseReason.UserClosing Then
@@ -93,6 +94,10 @@ Partial Public Class CopieDB
                 log.Log("Version : " + My.Application.Deployment.CurrentVersion.ToString + "-----------------------------------------" + vbCrLf + "Arrêt VP2SQL le " + Now + vbCrLf + "-----------------------------------------")
             Catch ex As System.Exception
                 log.Log("-----------------------------------------" + vbCrLf + "Arrêt copie4db le " + Now + vbCrLf + "-----------------------------------------")
+            End Try
+            Try
+                Sauve_ini()
+            Catch
             End Try
             e.Cancel = True
             Me.Visible = False
@@ -232,7 +237,7 @@ Partial Public Class CopieDB
         NotifyIcon2.Text = "Contrôle Alarmes Météo"
         NotifyIcon2.Visible = False
     End Sub
-    Private Sub NotifyIcon2_DoubleClick(ByVal Sender As Object, e As System.EventArgs) Handles NotifyIcon2.DoubleClick, MenuItem2.Click
+    Private Sub NotifyIcon2_DoubleClick(ByVal Sender As Object, e As System.EventArgs) Handles MenuItem2.Click
         Me.Activate()
         NotifyIcon2.Visible = False
         Me.Show()
@@ -549,7 +554,6 @@ Partial Public Class CopieDB
                 NOAAChk.CheckState = CheckState.Checked     'force NOAA pour acces rep
             Else
                 MiniMaxiChk.CheckState = CheckState.Unchecked
-                NOAAChk.CheckState = CheckState.Unchecked     'depend de NOAA pour acces rep
             End If
             NomRep.Text = I_Repert
             ' rep My

@@ -116,8 +116,11 @@ Partial Public Class CopieDB
             End If
             If running = False Then Exit Sub
         Catch ex As Exception
-            ' The error is logged and not rethrown, so the caller keeps running.
+            ' The error is logged and not rethrown, so the caller keeps running. All five flags were
+            ' True when the steps began, so they are set back and the next tick transfers again.
             log.Log("transfert." & Now.ToString & vbCr & ex.ToString)
+            GlobalVariables.fin_1 = True : GlobalVariables.fin_2 = True : GlobalVariables.fin_3 = True
+            GlobalVariables.fin_4 = True : GlobalVariables.fin_5 = True
         End Try
     End Sub
 

@@ -99,7 +99,8 @@ Partial Public Class CopieDB
                 Transfert()
             End If
         Catch ex As Exception
-            ' Every error is swallowed here, which leaves the LED red and the timer stopped.
+            ' Every error is logged here, and leaves the LED red and the timer stopped.
+            log.Log("Lancement." & Now.ToString & vbCr & ex.ToString)
             ff = "a"
         End Try
     End Sub
@@ -238,13 +239,14 @@ Partial Public Class CopieDB
                 D_DéConnexion_DB()
                 Return True
             Catch ex As Exception
-                ' OK and Cancel both end with False; OK falls through to the final Return False.
-                ' The caller then starts the initial copy either way.
+                ' OK falls through to the final Return False, and the caller starts the initial copy.
+                ' Cancel ends with True, as for a table that exists, so no copy starts.
                 If MessageBox.Show("La table " + table + " va être créée", "CopyDB", MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = DialogResult.Cancel Then
                     D_DéConnexion_DB()
                     log.Log("--Vous pouvez lancer la requête suivante sur le site distant pour vérifier l'accès au catalogue " + req + Now.ToString("dd/MM/yyyy HH:mm:ss "))
-                    Return False
+                    Return True
                 End If
+                D_DéConnexion_DB()
             End Try
         Catch ex As Exception
             MsgBox("Il semble y avoir un problème d'accès au catalogue des tables distantes" + vbCr + vbCr + "le programme va être fermé voir les logs" + req, MsgBoxStyle.Information, "OK")
@@ -263,8 +265,8 @@ Partial Public Class CopieDB
 
     End Sub
     ''' <summary>
-    ''' A missing local table is fatal. The program exits whatever the answer to the Yes/No
-    ''' question.
+    ''' A missing local table is fatal unless the user answers Yes to selecting another table;
+    ''' then it returns False.
     ''' </summary>
     Public Function L_TableExists(table As String) As Boolean
 
@@ -281,12 +283,17 @@ Partial Public Class CopieDB
             Try
                 Reader.Read()
                 Dim last_tstamp_data As String = Reader("table_name").ToString
+                Reader.Close()
 
 
                 Console.WriteLine("vv")
                 Return True
             Catch ex As Exception
                 res = MsgBox("La table " + table + " n'existe pas sur le serveur local." + vbCr + "Voulez-vous sélectionner une table existante ?", MsgBoxStyle.YesNo, "Erreur")
+                If res = MsgBoxResult.Yes Then
+                    Reader.Close()
+                    Return False
+                End If
                 Dim cancel As Boolean = True
                 NotifyIcon2.Dispose()
                 Try
@@ -345,6 +352,7 @@ Partial Public Class CopieDB
             ' The name lookup falls back to a case-insensitive match, so "recdateTZ" finds the
             ' column selected as recdatetz.
             L_last_recdateTZ_data = Reader("recdateTZ").ToString
+            Reader.Close()
 
             L_LastTS_Data.Text = L_last_tstamp_data
             L_LastRecdTZ_Data.Text = L_last_recdateTZ_data
@@ -355,6 +363,7 @@ Partial Public Class CopieDB
 
             D_last_tstamp_data = Reader("tstamp").ToString
             D_last_recdateTZ_data = Reader("recdateTZ").ToString
+            Reader.Close()
 
             D_LastTS_Data.Text = D_last_tstamp_data
             D_LastRecdTZ_Data.Text = D_last_recdateTZ_data
@@ -380,6 +389,7 @@ Partial Public Class CopieDB
             Reader.Read()
             L_last_tstamp_Minimaxi = Reader("tstamp").ToString
             L_last_recdateTZ_minimaxi = Reader("recdateTZ").ToString
+            Reader.Close()
 
             L_LastTS_Minimaxi.Text = L_last_tstamp_Minimaxi
             L_LastRecdTZ_Minimaxi.Text = L_last_recdateTZ_minimaxi
@@ -389,6 +399,7 @@ Partial Public Class CopieDB
             Reader.Read()
             D_last_tstamp_Minimaxi = Reader("tstamp").ToString
             D_last_recdateTZ_minimaxi = Reader("recdateTZ").ToString
+            Reader.Close()
             D_LastTS_minimaxi.Text = D_last_tstamp_Minimaxi
             D_LastRecdTZ_Minimaxi.Text = D_last_recdateTZ_minimaxi
 
@@ -417,12 +428,14 @@ Partial Public Class CopieDB
             ' variables only.
             L_last_tstamp_alldata = Reader("tstamp").ToString
             L_last_Datetime_alldata = Reader("datetime").ToString
+            Reader.Close()
 
             cmd = New OdbcCommand(req, db_D)
             Reader = cmd.ExecuteReader
             Reader.Read()
             D_last_tstamp_alldata = Reader("tstamp").ToString
             D_last_Datetime_alldata = Reader("datetime").ToString
+            Reader.Close()
 
             D_LastTS_Alldata.Text = D_last_tstamp_alldata
             D_last_Datetime.Text = D_last_Datetime_alldata
@@ -449,12 +462,14 @@ Partial Public Class CopieDB
             Reader.Read()
             L_last_tstamp_NOAAJour = Reader("tstamp").ToString
             L_last_amj_NOAAJour = CStr(Reader("amj").ToString)
+            Reader.Close()
 
             cmd = New OdbcCommand(req, db_D)
             Reader = cmd.ExecuteReader
             Reader.Read()
             D_last_tstamp_NOAAJour = Reader("tstamp").ToString
             D_last_amj_NOAA_j = CStr(Reader("amj").ToString)
+            Reader.Close()
 
             D_LastTS_NOAAJour.Text = D_last_tstamp_NOAAJour
             D_Last_amj_NOAAJour.Text = CStr(D_last_amj_NOAA_j).ToString
@@ -481,12 +496,14 @@ Partial Public Class CopieDB
             Reader.Read()
             L_last_tstamp_NOAAMois = Reader("tstamp").ToString
             L_last_am_NOAAMois = CStr(Reader("am").ToString)
+            Reader.Close()
 
             cmd = New OdbcCommand(req, db_D)
             Reader = cmd.ExecuteReader
             Reader.Read()
             D_last_tstamp_NOAAMois = Reader("tstamp").ToString
             D_last_am_NOAA_m = CStr(Reader("am").ToString)
+            Reader.Close()
 
             D_LastTS_NOAAMois.Text = D_last_tstamp_NOAAMois
             D_Last_am_NOAAMois.Text = CStr(D_last_am_NOAA_m).ToString

@@ -46,9 +46,9 @@ Module DBase
          Return True
       Catch ex As System.Exception
          ' Masking only matches when the string holds ";PWD=<password>;", that is, when L_pw is
-         ' not empty.
+         ' not empty. The log and the message show the masked string.
          log.Log(Now.ToString & "Connection KO, paramètres invalides" & vbCrLf & Strings.Replace(db_L.ConnectionString, ";PWD=" & L_pw & ";", ";PWD=****;") & vbCrLf & ex.ToString)
-         Dim Erreur0 As MsgBoxResult = MsgBox("Connection KO, paramètres locaux invalides" & vbCrLf & db_L.ConnectionString & vbCrLf & ex.ToString, MsgBoxStyle.Information, "OK")
+         Dim Erreur0 As MsgBoxResult = MsgBox("Connection KO, paramètres locaux invalides" & vbCrLf & Strings.Replace(db_L.ConnectionString, ";PWD=" & L_pw & ";", ";PWD=****;") & vbCrLf & ex.ToString, MsgBoxStyle.Information, "OK")
          Return False
       End Try
    End Function
@@ -95,7 +95,7 @@ Module DBase
          If essai_reconnect() Then
             Return True
          End If
-         Dim Erreur0 As MsgBoxResult = MsgBox("Connection KO, paramètres distants invalides" & vbCr & db_D.ConnectionString & vbCr & ex.ToString, MsgBoxStyle.Information, "OK")
+         Dim Erreur0 As MsgBoxResult = MsgBox("Connection KO, paramètres distants invalides" & vbCr & Strings.Replace(db_D.ConnectionString, ";PWD=" & D_pw & ";", ";PWD=****;") & vbCr & ex.ToString, MsgBoxStyle.Information, "OK")
          db_D = Nothing
          Return False
       End Try

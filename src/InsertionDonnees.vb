@@ -494,6 +494,7 @@ Module InsertionDonnees
                     Dim dd As String = "ff"
                 End Try
             End While
+            dr.Close()
             ' This returns True once the reader is exhausted, even if some rows were logged as
             ' failed.
             Return True
@@ -622,6 +623,7 @@ Module InsertionDonnees
                     Dim dd As String = "ff"
                 End Try
             End While
+            dr.Close()
             Return True
         Catch ex As Exception
         End Try
@@ -692,6 +694,7 @@ Module InsertionDonnees
                     Dim dd As String = "ff"
                 End Try
             End While
+            dr.Close()
             ' This returns True once every row has been tried, whatever happened to the individual
             ' inserts.
             Return True
@@ -913,6 +916,7 @@ Module InsertionDonnees
                     ' This stops the read at the first row that cannot be filled. The rows after
                     ' it in this result are not copied in this pass. Lit_jour, Lit_mois and
                     ' Lit_alldata log the row and continue instead.
+                    dr.Close()
                     Return False
                 End Try
 
@@ -1107,9 +1111,8 @@ Module InsertionDonnees
 
                     End With
 
-                    ' Update_minimaxi returns False on failure without writing to the log. The
-                    ' flag is not checked here, so a rejected row leaves no trace and the loop
-                    ' continues.
+                    ' Update_minimaxi logs a rejected row and returns False. The flag is not
+                    ' checked here, and the loop continues.
                     test = Update_minimaxi(Minimaxi_record(nr))
 
                 Catch ex As Exception
@@ -1117,6 +1120,7 @@ Module InsertionDonnees
                     ff = "a"
                     ' The first row whose fields cannot be read ends the whole pass with False,
                     ' and later rows in the result are skipped.
+                    dr.Close()
                     Return False
                 End Try
             End While
@@ -1208,7 +1212,7 @@ Module InsertionDonnees
             dr_jour.CoucherJour & "','" &
             dr_jour.DureeJour.Replace(",", ".") & "','" &
             dr_jour.hSoleilJour.Replace(",", ".") & "','" &
-            dr_jour.JourSoleil & "','" &
+            dr_jour.JourSoleil.Replace(",", ".") & "','" &
             dr_jour.VentDom & "','" &
             dr_jour.pluie.Replace(",", ".") & "','" &
             dr_jour.Max_Raf.Replace(",", ".") & "','" &
@@ -1252,7 +1256,7 @@ Module InsertionDonnees
             "coucher_jour= '" & dr_jour.CoucherJour & "'," &
             "duree_jour_minutes= '" & dr_jour.DureeJour.Replace(",", ".") & "'," &
             "soleil_jour_minutes= '" & dr_jour.hSoleilJour.Replace(",", ".") & "'," &
-            "jour_ensoleille= '" & dr_jour.JourSoleil & "'," &
+            "jour_ensoleille= '" & dr_jour.JourSoleil.Replace(",", ".") & "'," &
             "vent_dom= '" & dr_jour.VentDom & "'," &
             "Pluie= '" & dr_jour.pluie.Replace(",", ".") & "'," &
             "Max_Rafale= '" & dr_jour.Max_Raf.Replace(",", ".") & "'," &
@@ -1438,7 +1442,7 @@ Module InsertionDonnees
              "'" & dr_mois.j_amplitude_min & "'," &
              "'" & dr_mois.max_vent.Replace(",", ".") & "'," &
              "'" & dr_mois.j_max_uv & "'," &
-             "'" & dr_mois.max_solar & "'," &
+             "'" & dr_mois.max_solar.Replace(",", ".") & "'," &
              "'" & dr_mois.j_max_solar & "'," &
              "'" & dr_mois.j_max_vent & "'," &
              "'" & dr_mois.energie_mois.Replace(",", ".") & "'" &
@@ -1489,7 +1493,7 @@ Module InsertionDonnees
             "V50 = '" & dr_mois.V50.Replace(",", ".") & "'," &
             "UV_dose= '" & dr_mois.UV_dose.Replace(",", ".") & "'," &
             "UV_max= '" & dr_mois.max_uv.Replace(",", ".") & "'," &
-            "Rad_moy_m2_heure= '" & dr_mois.Rad & "'," &
+            "Rad_moy_m2_heure= '" & dr_mois.Rad.Replace(",", ".") & "'," &
             "Amplitude_max = '" & dr_mois.amplitude_max.Replace(",", ".") & "'," &
             "j_Amplitude_max = '" & dr_mois.j_amplitude_max & "'," &
             "Amplitude_min = '" & dr_mois.amplitude_min.Replace(",", ".") & "'," &
@@ -1498,7 +1502,7 @@ Module InsertionDonnees
             "j_max_pluie = '" & dr_mois.J_Max_Pluie & "'," &
             "vent_max = '" & dr_mois.max_vent.Replace(",", ".") & "'," &
             "j_uv = '" & dr_mois.j_max_uv & "'," &
-            "solar_max = '" & dr_mois.max_solar & "'," &
+            "solar_max = '" & dr_mois.max_solar.Replace(",", ".") & "'," &
             "j_solar = '" & dr_mois.j_max_solar & "'," &
             "j_vent_max = '" & dr_mois.j_max_vent & "'," &
             "energie_mois_w_m2 = '" & dr_mois.energie_mois.Replace(",", ".") & "';"
@@ -1515,6 +1519,14 @@ Module InsertionDonnees
         Return True
     End Function
     ''' <summary>
+    ''' A value for the SQL text: NULL for an empty value, which is how ToString gives a NULL
+    ''' column, and the value quoted otherwise.
+    ''' </summary>
+    Private Function SqlValue(ByVal valeur As String) As String
+        If valeur = "" Then Return "NULL"
+        Return "'" & valeur & "'"
+    End Function
+    ''' <summary>
     ''' Inserts one alldata row into db_D with no duplicate handling. It returns False after logging
     ''' when the statement fails.
     ''' </summary>
@@ -1525,16 +1537,16 @@ Module InsertionDonnees
         End If
         Dim sSQL As String = ""
         Try
-            ' These values go in unquoted, so after the comma swap each field must read as a
-            ' number on its own. The datetime column is rebuilt from tstamp with from_unixtime,
+            ' The values go through SqlValue after the comma swap, so a NULL column stays NULL.
+            ' The datetime column is rebuilt from tstamp with from_unixtime,
             ' which counts seconds since the Unix epoch in the server session's time zone. The
             ' source DateTime text kept in alldata_Date is not part of this statement.
-            sSQL = "INSERT INTO alldata (datetime,T,Tmax,Tmin, H,D, W,G,B,RR,R,P,S,A,Tstamp  ) VALUES " &
+            sSQL = "INSERT INTO alldata (datetime,T,Tmax,Tmin, H,D, W,G,B,RR,R,P,S,UV,A,Tstamp  ) VALUES " &
                 "( from_unixtime(" & All_R.tstamp & ")," &
-                "" & All_R.T.Replace(",", ".") & "," & All_R.Tmax.Replace(",", ".") & "," & All_R.Tmin.Replace(",", ".") & "," &
-                "" & All_R.H.Replace(",", ".") & "," & All_R.D.Replace(",", ".") & "," & All_R.W.Replace(",", ".") & "," & All_R.G.Replace(",", ".") & "," &
-                "" & All_R.B.Replace(",", ".") & "," & All_R.RR.Replace(",", ".") & "," & All_R.R.Replace(",", ".") & "," & All_R.P.Replace(",", ".") & "," &
-                "" & All_R.S.Replace(",", ".") & "," & All_R.A.Replace(",", ".") & "," & All_R.tstamp &
+                "" & SqlValue(All_R.T.Replace(",", ".")) & "," & SqlValue(All_R.Tmax.Replace(",", ".")) & "," & SqlValue(All_R.Tmin.Replace(",", ".")) & "," &
+                "" & SqlValue(All_R.H.Replace(",", ".")) & "," & SqlValue(All_R.D.Replace(",", ".")) & "," & SqlValue(All_R.W.Replace(",", ".")) & "," & SqlValue(All_R.G.Replace(",", ".")) & "," &
+                "" & SqlValue(All_R.B.Replace(",", ".")) & "," & SqlValue(All_R.RR.Replace(",", ".")) & "," & SqlValue(All_R.R.Replace(",", ".")) & "," & SqlValue(All_R.P.Replace(",", ".")) & "," &
+                "" & SqlValue(All_R.S.Replace(",", ".")) & "," & SqlValue(All_R.UV.Replace(",", ".")) & "," & SqlValue(All_R.A.Replace(",", ".")) & "," & All_R.tstamp &
                 ")"
 
             sSQL = DBase.Encode(sSQL)
@@ -1557,12 +1569,11 @@ Module InsertionDonnees
         If db_D.State = ConnectionState.Closed Then
             DBase.D_Connexion_DB()
         End If
-        Dim sSQL As String
+        Dim sSQL As String = ""
         Try
-            ' Only annee, mois, jour and ventdom are quoted. Every other value, including
-            ' recdateTZ, recdateUTC and each TStamp_ and recdateTZ_ field, is placed as bare text.
-            ' Each of those must therefore read as a SQL literal by itself. As in Update_mois,
-            ' columns and values are matched by position, so keep both lists in the same order.
+            ' Every value but tstamp goes through SqlValue, so a date-time read as text stays one
+            ' literal and a NULL column stays NULL. As in Update_mois, columns and values are
+            ' matched by position, so keep both lists in the same order.
             sSQL = "   INSERT INTO minimaxi ( " &
                       "tstamp , " &
                         "recdateTZ , " &
@@ -1622,73 +1633,72 @@ Module InsertionDonnees
                         "DegdayCool_Jour , " &
                         "WindRun_Jour " &
                     " ) values (" &
-                       "" & Minmax_R.tstamp & "," & Minmax_R.recdateTZ & "," & Minmax_R.recdateUTC & ",'" & Minmax_R.annee & "','" & Minmax_R.mois & "','" & Minmax_R.jour & "','" & Minmax_R.ventdom & "'," & Minmax_R.t_out_mini.Replace(",", ".") & "," & Minmax_R.TStamp_t_out_mini & "," & Minmax_R.recdateTZ_t_out_mini & "," & Minmax_R.t_out_maxi.Replace(",", ".") & "," & Minmax_R.TStamp_t_out_maxi & "," & Minmax_R.recdateTZ_t_out_maxi & "," & Minmax_R.h_out_mini.Replace(",", ".") & "," & Minmax_R.TStamp_h_out_mini & "," & Minmax_R.recdateTZ_h_out_mini & "," & Minmax_R.h_out_maxi.Replace(",", ".") & "," & Minmax_R.TStamp_h_out_maxi & "," & Minmax_R.recdateTZ_h_out_maxi & "," & Minmax_R.chill_mini.Replace(",", ".") & "," & Minmax_R.TStamp_chill_mini & "," & Minmax_R.recdateTZ_chill_mini & "," & Minmax_R.dew_mini.Replace(",", ".") & "," & Minmax_R.TStamp_dew_mini & "," & Minmax_R.recdateTZ_dew_mini & "," & Minmax_R.dew_maxi.Replace(",", ".") & "," & Minmax_R.TStamp_dew_maxi & "," & Minmax_R.recdateTZ_dew_maxi & "," & Minmax_R.bar_mini.Replace(",", ".") & "," & Minmax_R.TStamp_bar_mini & "," & Minmax_R.recdateTZ_bar_mini & "," & Minmax_R.bar_maxi.Replace(",", ".") & "," & Minmax_R.TStamp_bar_maxi & "," & Minmax_R.recdateTZ_bar_maxi & "," & Minmax_R.Gust_maxi.Replace(",", ".") & "," & Minmax_R.TStamp_Gust_maxi & "," & Minmax_R.recdateTZ_Gust_maxi & "," & Minmax_R.UV_maxi.Replace(",", ".") & "," & Minmax_R.TStamp_UV_maxi & "," & Minmax_R.recdateTZ_UV_maxi & "," & Minmax_R.SolarRad_maxi.Replace(",", ".") & "," & Minmax_R.TStamp_SolarRad_maxi & "," & Minmax_R.recdateTZ_SolarRad_maxi & "," & Minmax_R.Rain_jour.Replace(",", ".") & "," & Minmax_R.t_out_moy.Replace(",", ".") & "," & Minmax_R.h_out_moy.Replace(",", ".") & "," & Minmax_R.dew_moy.Replace(",", ".") & "," & Minmax_R.UV_moy.Replace(",", ".") & "," & Minmax_R.bar_moy.Replace(",", ".") & "," & Minmax_R.vent_moy.Replace(",", ".") & "," & Minmax_R.UV_Dose_jour.Replace(",", ".") & "," & Minmax_R.daily_solarrad.Replace(",", ".") & "," & Minmax_R.Energie_jour.Replace(",", ".") & "," & Minmax_R.ET_jour.Replace(",", ".") & "," & Minmax_R.DegdayHeat_Jour.Replace(",", ".") & "," & Minmax_R.DegdayCool_Jour.Replace(",", ".") & "," & Minmax_R.WindRun_Jour.Replace(",", ".") &
+                       "" & Minmax_R.tstamp & "," & SqlValue(Minmax_R.recdateTZ) & "," & SqlValue(Minmax_R.recdateUTC) & "," & SqlValue(Minmax_R.annee) & "," & SqlValue(Minmax_R.mois) & "," & SqlValue(Minmax_R.jour) & "," & SqlValue(Minmax_R.ventdom) & "," & SqlValue(Minmax_R.t_out_mini.Replace(",", ".")) & "," & SqlValue(Minmax_R.TStamp_t_out_mini) & "," & SqlValue(Minmax_R.recdateTZ_t_out_mini) & "," & SqlValue(Minmax_R.t_out_maxi.Replace(",", ".")) & "," & SqlValue(Minmax_R.TStamp_t_out_maxi) & "," & SqlValue(Minmax_R.recdateTZ_t_out_maxi) & "," & SqlValue(Minmax_R.h_out_mini.Replace(",", ".")) & "," & SqlValue(Minmax_R.TStamp_h_out_mini) & "," & SqlValue(Minmax_R.recdateTZ_h_out_mini) & "," & SqlValue(Minmax_R.h_out_maxi.Replace(",", ".")) & "," & SqlValue(Minmax_R.TStamp_h_out_maxi) & "," & SqlValue(Minmax_R.recdateTZ_h_out_maxi) & "," & SqlValue(Minmax_R.chill_mini.Replace(",", ".")) & "," & SqlValue(Minmax_R.TStamp_chill_mini) & "," & SqlValue(Minmax_R.recdateTZ_chill_mini) & "," & SqlValue(Minmax_R.dew_mini.Replace(",", ".")) & "," & SqlValue(Minmax_R.TStamp_dew_mini) & "," & SqlValue(Minmax_R.recdateTZ_dew_mini) & "," & SqlValue(Minmax_R.dew_maxi.Replace(",", ".")) & "," & SqlValue(Minmax_R.TStamp_dew_maxi) & "," & SqlValue(Minmax_R.recdateTZ_dew_maxi) & "," & SqlValue(Minmax_R.bar_mini.Replace(",", ".")) & "," & SqlValue(Minmax_R.TStamp_bar_mini) & "," & SqlValue(Minmax_R.recdateTZ_bar_mini) & "," & SqlValue(Minmax_R.bar_maxi.Replace(",", ".")) & "," & SqlValue(Minmax_R.TStamp_bar_maxi) & "," & SqlValue(Minmax_R.recdateTZ_bar_maxi) & "," & SqlValue(Minmax_R.Gust_maxi.Replace(",", ".")) & "," & SqlValue(Minmax_R.TStamp_Gust_maxi) & "," & SqlValue(Minmax_R.recdateTZ_Gust_maxi) & "," & SqlValue(Minmax_R.UV_maxi.Replace(",", ".")) & "," & SqlValue(Minmax_R.TStamp_UV_maxi) & "," & SqlValue(Minmax_R.recdateTZ_UV_maxi) & "," & SqlValue(Minmax_R.SolarRad_maxi.Replace(",", ".")) & "," & SqlValue(Minmax_R.TStamp_SolarRad_maxi) & "," & SqlValue(Minmax_R.recdateTZ_SolarRad_maxi) & "," & SqlValue(Minmax_R.Rain_jour.Replace(",", ".")) & "," & SqlValue(Minmax_R.t_out_moy.Replace(",", ".")) & "," & SqlValue(Minmax_R.h_out_moy.Replace(",", ".")) & "," & SqlValue(Minmax_R.dew_moy.Replace(",", ".")) & "," & SqlValue(Minmax_R.UV_moy.Replace(",", ".")) & "," & SqlValue(Minmax_R.bar_moy.Replace(",", ".")) & "," & SqlValue(Minmax_R.vent_moy.Replace(",", ".")) & "," & SqlValue(Minmax_R.UV_Dose_jour.Replace(",", ".")) & "," & SqlValue(Minmax_R.daily_solarrad.Replace(",", ".")) & "," & SqlValue(Minmax_R.Energie_jour.Replace(",", ".")) & "," & SqlValue(Minmax_R.ET_jour.Replace(",", ".")) & "," & SqlValue(Minmax_R.DegdayHeat_Jour.Replace(",", ".")) & "," & SqlValue(Minmax_R.DegdayCool_Jour.Replace(",", ".")) & "," & SqlValue(Minmax_R.WindRun_Jour.Replace(",", ".")) &
                         ")" &
                         " On DUPLICATE KEY UPDATE " &
-                        "recdateTZ = " & Minmax_R.recdateTZ & "," &
-                        "recdateutc = " & Minmax_R.recdateUTC & "," &
-                        "annee = '" & Minmax_R.annee & "'," &
-                        "mois= '" & Minmax_R.mois & "'," &
-                        "jour = '" & Minmax_R.jour & "'," &
-                        "ventdom = '" & Minmax_R.ventdom & "'," &
-                        "t_out_mini = " & Minmax_R.t_out_mini.Replace(",", ".") & "," &
-                        "tstamp_t_out_mini = " & Minmax_R.TStamp_t_out_mini & "," &
-                        "recdateTZ_t_out_mini = " & Minmax_R.recdateTZ_t_out_mini & "," &
-                        "t_out_maxi = " & Minmax_R.t_out_maxi.Replace(",", ".") & "," &
-                        "TStamp_t_out_maxi = " & Minmax_R.TStamp_t_out_maxi & "," &
-                        "recdateTZ_t_out_maxi = " & Minmax_R.recdateTZ_t_out_maxi & "," &
-                        "h_out_mini = " & Minmax_R.h_out_mini.Replace(",", ".") & "," &
-                        "TStamp_h_out_mini = " & Minmax_R.TStamp_h_out_mini & "," &
-                        "recdateTZ_h_out_mini = " & Minmax_R.recdateTZ_h_out_mini & "," &
-                        "h_out_maxi = " & Minmax_R.h_out_maxi.Replace(",", ".") & "," &
-                        "TStamp_h_out_maxi = " & Minmax_R.TStamp_h_out_maxi & "," &
-                        "recdateTZ_h_out_maxi = " & Minmax_R.recdateTZ_h_out_maxi & "," &
-                        "chill_mini = " & Minmax_R.chill_mini.Replace(",", ".") & "," &
-                        "TStamp_chill_mini = " & Minmax_R.TStamp_chill_mini & "," &
-                        "recdateTZ_chill_mini = " & Minmax_R.recdateTZ_chill_mini & "," &
-                        "dew_mini = " & Minmax_R.dew_mini.Replace(",", ".") & "," &
-                        "TStamp_dew_mini = " & Minmax_R.TStamp_dew_mini & "," &
-                        "recdateTZ_dew_mini = " & Minmax_R.recdateTZ_dew_mini & "," &
-                        "dew_maxi = " & Minmax_R.dew_maxi.Replace(",", ".") & "," &
-                        "TStamp_dew_maxi = " & Minmax_R.TStamp_dew_maxi & "," &
-                        "recdateTZ_dew_maxi = " & Minmax_R.recdateTZ_dew_maxi & "," &
-                        "bar_mini = " & Minmax_R.bar_mini.Replace(",", ".") & "," &
-                        "TStamp_bar_mini = " & Minmax_R.TStamp_bar_mini & "," &
-                        "recdateTZ_bar_mini = " & Minmax_R.recdateTZ_bar_mini & "," &
-                        "bar_maxi = " & Minmax_R.bar_maxi.Replace(",", ".") & "," &
-                        "TStamp_bar_maxi = " & Minmax_R.TStamp_bar_maxi & "," &
-                        "recdateTZ_bar_maxi = " & Minmax_R.recdateTZ_bar_maxi & "," &
-                        "Gust_maxi = " & Minmax_R.Gust_maxi.Replace(",", ".") & "," &
-                        "TStamp_Gust_maxi = " & Minmax_R.TStamp_Gust_maxi & "," &
-                        "recdateTZ_Gust_maxi = " & Minmax_R.recdateTZ_Gust_maxi & "," &
-                        "UV_maxi = " & Minmax_R.UV_maxi.Replace(",", ".") & "," &
-                        "TStamp_UV_maxi = " & Minmax_R.TStamp_UV_maxi & "," &
-                        "recdateTZ_UV_maxi = " & Minmax_R.recdateTZ_UV_maxi & "," &
-                        "SolarRad_maxi = " & Minmax_R.SolarRad_maxi.Replace(",", ".") & "," &
-                        "TStamp_SolarRad_maxi = " & Minmax_R.TStamp_SolarRad_maxi & "," &
-                        "recdateTZ_SolarRad_maxi = " & Minmax_R.recdateTZ_SolarRad_maxi & "," &
-                        "Rain_jour = " & Minmax_R.Rain_jour.Replace(",", ".") & "," &
-                        "t_out_moy = " & Minmax_R.t_out_moy.Replace(",", ".") & "," &
-                        "h_out_moy = " & Minmax_R.h_out_moy.Replace(",", ".") & "," &
-                        "dew_moy = " & Minmax_R.dew_moy.Replace(",", ".") & "," &
-                        "UV_moy = " & Minmax_R.UV_moy.Replace(",", ".") & "," &
-                        "bar_moy = " & Minmax_R.bar_moy.Replace(",", ".") & "," &
-                        "vent_moy = " & Minmax_R.vent_moy.Replace(",", ".") & "," &
-                        "UV_Dose_jour = " & Minmax_R.UV_Dose_jour.Replace(",", ".") & "," &
-                        "Solarrad_moy = " & Minmax_R.daily_solarrad.Replace(",", ".") & "," &
-                        "daily_energy = " & Minmax_R.Energie_jour.Replace(",", ".") & "," &
-                        "ET_jour = " & Minmax_R.ET_jour.Replace(",", ".") & "," &
-                        "DegdayHeat_Jour = " & Minmax_R.DegdayHeat_Jour.Replace(",", ".") & "," &
-                        "DegdayCool_Jour = " & Minmax_R.DegdayCool_Jour.Replace(",", ".") & "," &
-                        "WindRun_Jour = " & Minmax_R.WindRun_Jour.Replace(",", ".") & ";"
+                        "recdateTZ = " & SqlValue(Minmax_R.recdateTZ) & "," &
+                        "recdateutc = " & SqlValue(Minmax_R.recdateUTC) & "," &
+                        "annee = " & SqlValue(Minmax_R.annee) & "," &
+                        "mois= " & SqlValue(Minmax_R.mois) & "," &
+                        "jour = " & SqlValue(Minmax_R.jour) & "," &
+                        "ventdom = " & SqlValue(Minmax_R.ventdom) & "," &
+                        "t_out_mini = " & SqlValue(Minmax_R.t_out_mini.Replace(",", ".")) & "," &
+                        "tstamp_t_out_mini = " & SqlValue(Minmax_R.TStamp_t_out_mini) & "," &
+                        "recdateTZ_t_out_mini = " & SqlValue(Minmax_R.recdateTZ_t_out_mini) & "," &
+                        "t_out_maxi = " & SqlValue(Minmax_R.t_out_maxi.Replace(",", ".")) & "," &
+                        "TStamp_t_out_maxi = " & SqlValue(Minmax_R.TStamp_t_out_maxi) & "," &
+                        "recdateTZ_t_out_maxi = " & SqlValue(Minmax_R.recdateTZ_t_out_maxi) & "," &
+                        "h_out_mini = " & SqlValue(Minmax_R.h_out_mini.Replace(",", ".")) & "," &
+                        "TStamp_h_out_mini = " & SqlValue(Minmax_R.TStamp_h_out_mini) & "," &
+                        "recdateTZ_h_out_mini = " & SqlValue(Minmax_R.recdateTZ_h_out_mini) & "," &
+                        "h_out_maxi = " & SqlValue(Minmax_R.h_out_maxi.Replace(",", ".")) & "," &
+                        "TStamp_h_out_maxi = " & SqlValue(Minmax_R.TStamp_h_out_maxi) & "," &
+                        "recdateTZ_h_out_maxi = " & SqlValue(Minmax_R.recdateTZ_h_out_maxi) & "," &
+                        "chill_mini = " & SqlValue(Minmax_R.chill_mini.Replace(",", ".")) & "," &
+                        "TStamp_chill_mini = " & SqlValue(Minmax_R.TStamp_chill_mini) & "," &
+                        "recdateTZ_chill_mini = " & SqlValue(Minmax_R.recdateTZ_chill_mini) & "," &
+                        "dew_mini = " & SqlValue(Minmax_R.dew_mini.Replace(",", ".")) & "," &
+                        "TStamp_dew_mini = " & SqlValue(Minmax_R.TStamp_dew_mini) & "," &
+                        "recdateTZ_dew_mini = " & SqlValue(Minmax_R.recdateTZ_dew_mini) & "," &
+                        "dew_maxi = " & SqlValue(Minmax_R.dew_maxi.Replace(",", ".")) & "," &
+                        "TStamp_dew_maxi = " & SqlValue(Minmax_R.TStamp_dew_maxi) & "," &
+                        "recdateTZ_dew_maxi = " & SqlValue(Minmax_R.recdateTZ_dew_maxi) & "," &
+                        "bar_mini = " & SqlValue(Minmax_R.bar_mini.Replace(",", ".")) & "," &
+                        "TStamp_bar_mini = " & SqlValue(Minmax_R.TStamp_bar_mini) & "," &
+                        "recdateTZ_bar_mini = " & SqlValue(Minmax_R.recdateTZ_bar_mini) & "," &
+                        "bar_maxi = " & SqlValue(Minmax_R.bar_maxi.Replace(",", ".")) & "," &
+                        "TStamp_bar_maxi = " & SqlValue(Minmax_R.TStamp_bar_maxi) & "," &
+                        "recdateTZ_bar_maxi = " & SqlValue(Minmax_R.recdateTZ_bar_maxi) & "," &
+                        "Gust_maxi = " & SqlValue(Minmax_R.Gust_maxi.Replace(",", ".")) & "," &
+                        "TStamp_Gust_maxi = " & SqlValue(Minmax_R.TStamp_Gust_maxi) & "," &
+                        "recdateTZ_Gust_maxi = " & SqlValue(Minmax_R.recdateTZ_Gust_maxi) & "," &
+                        "UV_maxi = " & SqlValue(Minmax_R.UV_maxi.Replace(",", ".")) & "," &
+                        "TStamp_UV_maxi = " & SqlValue(Minmax_R.TStamp_UV_maxi) & "," &
+                        "recdateTZ_UV_maxi = " & SqlValue(Minmax_R.recdateTZ_UV_maxi) & "," &
+                        "SolarRad_maxi = " & SqlValue(Minmax_R.SolarRad_maxi.Replace(",", ".")) & "," &
+                        "TStamp_SolarRad_maxi = " & SqlValue(Minmax_R.TStamp_SolarRad_maxi) & "," &
+                        "recdateTZ_SolarRad_maxi = " & SqlValue(Minmax_R.recdateTZ_SolarRad_maxi) & "," &
+                        "Rain_jour = " & SqlValue(Minmax_R.Rain_jour.Replace(",", ".")) & "," &
+                        "t_out_moy = " & SqlValue(Minmax_R.t_out_moy.Replace(",", ".")) & "," &
+                        "h_out_moy = " & SqlValue(Minmax_R.h_out_moy.Replace(",", ".")) & "," &
+                        "dew_moy = " & SqlValue(Minmax_R.dew_moy.Replace(",", ".")) & "," &
+                        "UV_moy = " & SqlValue(Minmax_R.UV_moy.Replace(",", ".")) & "," &
+                        "bar_moy = " & SqlValue(Minmax_R.bar_moy.Replace(",", ".")) & "," &
+                        "vent_moy = " & SqlValue(Minmax_R.vent_moy.Replace(",", ".")) & "," &
+                        "UV_Dose_jour = " & SqlValue(Minmax_R.UV_Dose_jour.Replace(",", ".")) & "," &
+                        "Solarrad_moy = " & SqlValue(Minmax_R.daily_solarrad.Replace(",", ".")) & "," &
+                        "daily_energy = " & SqlValue(Minmax_R.Energie_jour.Replace(",", ".")) & "," &
+                        "ET_jour = " & SqlValue(Minmax_R.ET_jour.Replace(",", ".")) & "," &
+                        "DegdayHeat_Jour = " & SqlValue(Minmax_R.DegdayHeat_Jour.Replace(",", ".")) & "," &
+                        "DegdayCool_Jour = " & SqlValue(Minmax_R.DegdayCool_Jour.Replace(",", ".")) & "," &
+                        "WindRun_Jour = " & SqlValue(Minmax_R.WindRun_Jour.Replace(",", ".")) & ";"
 
             sSQL = DBase.Encode(sSQL)
             cmd = New Odbc.OdbcCommand(sSQL, db_D)
             cmd.ExecuteNonQuery()
             GC.Collect()
         Catch ex As Exception
-            ' This Catch writes nothing to the log, unlike the other Update_ functions. The only
-            ' sign of failure is the False result.
+            log.Log("Erreur MàJ minimaxi !!!" & vbCr & sSQL & vbCr & ex.ToString)
             Return False
         End Try
         Return True

@@ -54,27 +54,40 @@ Public Module noaa_jour
     ''' <summary>
     ''' WithEvents lets the Handles clauses below attach DoWork and RunWorkerCompleted.
     ''' </summary>
-    Public WithEvents Bgw1 As New System.ComponentModel.BackgroundWorker
+    Public WithEvents Bgw1 As New System.ComponentModel.BackgroundWorker With {.WorkerReportsProgress = True}
 
     ''' <summary>
     ''' The order matters because RestoreBackup reads the file that CreateBackup has just written.
+    ''' The window is changed by Bgw1_ProgressChanged, on the window's thread.
     ''' </summary>
     Sub Bgw1_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles Bgw1.DoWork
-        CopieDB.PB2.Image = My.Resources.led_rouge
+        Bgw1.ReportProgress(0)
 
         CreateBackup()   ' on sauvegarde noaa_jour.sql
 
-        CopieDB.Statut.Text = "essai"
+        Bgw1.ReportProgress(50)
 
         RestoreBackup()
 
     End Sub
 
+    Sub Bgw1_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles Bgw1.ProgressChanged
+        If e.ProgressPercentage = 0 Then
+            CopieDB.PB2.Image = My.Resources.led_rouge
+        Else
+            CopieDB.Statut.Text = "essai"
+        End If
+    End Sub
+
     ''' <summary>
-    ''' Raised once DoWork returns, even when the restore failed, since its errors are caught
-    ''' inside.
+    ''' Raised on the window's thread once DoWork returns. When the dump or the restore failed, it
+    ''' shows the failure, and fin_4 stays False.
     ''' </summary>
     Sub Bgw1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles Bgw1.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            CopieDB.MaJ_Statut("Échec du chargement initial de la table noaa_jour, voir les logs", Color.Red)
+            Exit Sub
+        End If
 
         CopieDB.PB2.Image = My.Resources.led_vert
 
@@ -83,6 +96,7 @@ Public Module noaa_jour
 
         Application.DoEvents()
 
+        CopieDB.NouvelleTable("noaa_mois")
     End Sub
 
     Private Sub CreateBackup()
@@ -111,8 +125,10 @@ Public Module noaa_jour
 
         ' Extended inserts put many rows in one INSERT, so the restore sends one statement per
         ' block.
-        startInfo.Arguments = "--no-defaults --comments=False --default-character-set=utf8 --max_allowed_packet=1G --host=" & L_host & " --extended-insert=true --user=" & L_user & "  --password=" & L_pw & _
-              " --quote-names=FALSE --create-options=FALSE --port=" & L_port & " " & (L_db & " noaa_jour")
+        ' The password goes in the environment, as for the data dump.
+        startInfo.Arguments = "--no-defaults --comments=False --default-character-set=utf8 --max_allowed_packet=1G --host=" & QuoteArg(L_host) & " --extended-insert=true --user=" & QuoteArg(L_user) & _
+              " --quote-names=FALSE --create-options=FALSE --port=" & L_port & " " & (QuoteArg(L_db) & " noaa_jour")
+        startInfo.EnvironmentVariables("MYSQL_PWD") = L_pw
         startInfo.WindowStyle = ProcessWindowStyle.Minimized
         startInfo.FileName = pathCmd
         startInfo.RedirectStandardError = True
@@ -124,6 +140,7 @@ Public Module noaa_jour
         startInfo.ErrorDialog = False
 
         Dim DumpProcess As New Process()
+        Dim erreur As Exception = Nothing
 
         Try
             DumpProcess.StartInfo = startInfo
@@ -135,14 +152,19 @@ Public Module noaa_jour
             ' WaitForExit with no timeout also waits until the asynchronous handler has received
             ' the last line, so the writer can be closed next.
             DumpProcess.WaitForExit()
+            If DumpProcess.ExitCode <> 0 Then Throw New Exception(DumpProcess.StandardError.ReadToEnd())
 
         Catch ex As Exception
+            log.Log("Erreur chargement initial noaa_jour !!!" & vbCr & ex.ToString)
             ff = "a"
+            erreur = ex
         End Try
-        ' Reached even if mysqldump could not start, which leaves an empty file for RestoreBackup.
+        ' Reached even if mysqldump could not start; the error is thrown once the file is closed, so
+        ' RestoreBackup does not run.
         OutputStream1.Flush()
         OutputStream1.Close()
         DumpProcess.Close()
+        If erreur IsNot Nothing Then Throw erreur
 
     End Sub
     Private Sub OnDataReceived1(ByVal Sender As Object, ByVal e As DataReceivedEventArgs)
@@ -183,14 +205,14 @@ Public Module noaa_jour
                 cmd = New OdbcCommand(Sql, db_D)
                 cmd.ExecuteNonQuery()
 
-                Create_NOAAjour()
+                If Not Create_NOAAjour() Then Throw New Exception("Create_NOAAjour")
 
                 Sql = "LOCK TABLES noaa_jour WRITE;"
                 cmd = New OdbcCommand(Sql, db_D)
                 cmd.ExecuteNonQuery()
 
-                ' Each block is committed on its own. A failing block is skipped and the earlier
-                ' blocks stay.
+                ' Each block is committed on its own. A failing block is logged and skipped and the
+                ' earlier blocks stay.
                 For j = 1 To UBound(aText)
                     Try
                         Sql = "SET autocommit=0;"
@@ -213,6 +235,7 @@ Public Module noaa_jour
                         cmd.ExecuteNonQuery()
 
                     Catch ex As Exception
+                        log.Log("Erreur chargement initial noaa_jour !!!" & vbCr & ex.ToString)
                     End Try
                     GC.Collect()
                 Next
@@ -221,25 +244,20 @@ Public Module noaa_jour
                 cmd = New OdbcCommand(Sql, db_D)
                 cmd.ExecuteNonQuery()
 
-                Sql = "ALTER TABLE noaa_jour ADD PRIMARY KEY(tstamp);"
-                cmd = New OdbcCommand(Sql, db_D)
-                cmd.ExecuteNonQuery()
-
+                ' The primary key comes from Create_NOAAjour.
                 Sql = "CREATE INDEX ix_AMJ ON noaa_jour (amj) ;"
                 cmd = New OdbcCommand(Sql, db_D)
                 cmd.ExecuteNonQuery()
 
-                ' Skipped when an earlier step throws, so the connection can stay open.
-                D_DéConnexion_DB()
-
             Catch ex As Exception
+                log.Log("Erreur chargement initial noaa_jour !!!" & vbCr & ex.ToString)
+                Throw
             End Try
 
         Finally
             ReadStream.Close()
+            D_DéConnexion_DB()
         End Try
-        ' Runs whatever the outcome of the restore.
-        CopieDB.NouvelleTable("noaa_mois")
     End Sub
 
 End Module

@@ -65,19 +65,24 @@ Module alldata
     End Sub
 
     ''' <summary>
-    ''' Raised even when DoWork throws, so the LED and fin_3 are set whether or not the copy
-    ''' succeeded.
+    ''' Raised on the window's thread, even when DoWork throws: then the failure is shown, fin_3
+    ''' stays False and the chain stops there.
     ''' </summary>
     Public Sub Bgw1_RunWorkerCompleted(ByVal sender As Object, _
                         ByVal e As RunWorkerCompletedEventArgs) _
 Handles Bgw1.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            CopieDB.MaJ_Statut("Échec du chargement initial de la table alldata, voir les logs", Color.Red)
+            Exit Sub
+        End If
         CopieDB.Timer1.Start()
         CopieDB.PB2.Image = My.Resources.led_vert
         fin_3 = True
         Application.DoEvents()
+        Call CopieDB.NouvelleTable("noaa_jour")
     End Sub
 
-    Private Function QuoteArg(ByVal value As String) As String
+    Friend Function QuoteArg(ByVal value As String) As String
         ' Nothing is passed as an empty quoted argument "".
         Dim s As String = If(value, "")
         ' Windows argument quoting: backslashes before a quote are doubled and the quote is
@@ -108,9 +113,11 @@ Handles Bgw1.RunWorkerCompleted
         Dim myProcessStartInfo As New ProcessStartInfo(filespec)
         ' Extended inserts put many rows in one INSERT statement, so one failing part loses all of
         ' its rows.
+        ' The password goes in the environment, as for the data dump.
         myProcessStartInfo.Arguments = "--no-defaults --comments=False --default-character-set=utf8 --max_allowed_packet=1G --host=" & QuoteArg(L_host) &
-        " --extended-insert=true --user=" & QuoteArg(L_user) & "  --password=" & QuoteArg(L_pw) &
+        " --extended-insert=true --user=" & QuoteArg(L_user) &
         " --quote-names=FALSE --create-options=FALSE --port=" & L_port & " " & QuoteArg(L_db) & " alldata"
+        myProcessStartInfo.EnvironmentVariables("MYSQL_PWD") = L_pw
         myProcessStartInfo.WindowStyle = ProcessWindowStyle.Minimized
         myProcessStartInfo.FileName = filespec
         myProcessStartInfo.RedirectStandardError = True
@@ -121,6 +128,7 @@ Handles Bgw1.RunWorkerCompleted
         myProcessStartInfo.ErrorDialog = False
 
         Dim myProcess As New Process
+        Dim erreur As Exception = Nothing
         Try
             myProcess.StartInfo = myProcessStartInfo
             AddHandler myProcess.OutputDataReceived, AddressOf OnDataReceived1
@@ -129,12 +137,17 @@ Handles Bgw1.RunWorkerCompleted
             ' stream, so every line is written before the writer is closed.
             myProcess.BeginOutputReadLine()
             myProcess.WaitForExit()
+            If myProcess.ExitCode <> 0 Then Throw New Exception(myProcess.StandardError.ReadToEnd())
         Catch ex As Exception
+            log.Log("Erreur chargement initial alldata !!!" & vbCr & ex.ToString)
             ff = "a"
+            erreur = ex
         End Try
         OutputStream1.Flush()
         OutputStream1.Close()
         myProcess.Close()
+        ' A failed dump ends the worker here, before the restore.
+        If erreur IsNot Nothing Then Throw erreur
 
     End Sub
 
@@ -165,7 +178,7 @@ Handles Bgw1.RunWorkerCompleted
         nbl = UBound(sParts)
         Try
             D_Connexion_DB()
-            Call Create_Alldata()
+            If Not Create_Alldata() Then Throw New Exception("Create_Alldata")
 
             ' The write lock is released before ALTER TABLE and CREATE INDEX run.
             str = "LOCK TABLES alldata WRITE;"
@@ -178,7 +191,7 @@ Handles Bgw1.RunWorkerCompleted
                 Try
 
                     ' With autocommit off, each INSERT part is committed on its own. A part that
-                    ' fails is skipped and the loop goes on.
+                    ' fails is logged and skipped and the loop goes on.
                     str = "SET autocommit=0;"
                     cmd = New Odbc.OdbcCommand(str, db_D)
                     cmd.ExecuteNonQuery()
@@ -203,7 +216,7 @@ Handles Bgw1.RunWorkerCompleted
                     cmd.ExecuteNonQuery()
 
                 Catch ex As Exception
-
+                    log.Log("Erreur chargement initial alldata !!!" & vbCr & ex.ToString)
                 End Try
                 GC.Collect()
 
@@ -220,16 +233,13 @@ Handles Bgw1.RunWorkerCompleted
             cmd = New Odbc.OdbcCommand(str, db_D)
             cmd.ExecuteNonQuery()
 
-            D_DéConnexion_DB()
         Catch ex As Exception
-
+            log.Log("Erreur chargement initial alldata !!!" & vbCr & ex.ToString)
+            Throw
         Finally
             sr.Close()
+            D_DéConnexion_DB()
         End Try
-
-        CopieDB.PB2.Image = My.Resources.led_vert
-
-        Call CopieDB.NouvelleTable("noaa_jour")
 
     End Sub
 

@@ -127,16 +127,25 @@ Module data
         RestoreBackup()
     End Sub
     ''' <summary>
-    ''' RunWorkerCompleted is raised even when DoWork ended with an exception, so fin_1 is set in
-    ''' both cases.
+    ''' RunWorkerCompleted is raised on the window's thread, also when DoWork ended with an
+    ''' exception: then the failure is shown, fin_1 stays False and the chain stops there.
     ''' </summary>
     Public Sub Bgw1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles Bgw1.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            CopieDB.MaJ_Statut("Échec du chargement initial de la table data, voir les logs", Color.Red)
+            Exit Sub
+        End If
         fin_1 = True
         Application.DoEvents()
+        ' Lance le programme demande
+        CopieDB.PB2.Image = Global.CopieDBNew.My.Resources.Resources.led_vert
+        CopieDB.NouvelleTable("minimaxi")
     End Sub
     ''' <summary>
     ''' Dumps the data table of L_db into I_Repert\data.sql. A failed delete of the old file is
     ''' ignored, because the StreamWriter below opens with append False and overwrites it anyway.
+    ''' A dump that fails to start or ends with an error is logged and thrown once the file is
+    ''' closed, so the restore does not run.
     ''' </summary>
     Private Sub CreateBackup()
         Dim FichierSQL As String
@@ -157,7 +166,9 @@ Module data
         ' The dump also holds a CREATE TABLE, but RestoreBackup runs only the INSERT statements,
         ' so the table layout always comes from Create_Data. Extended inserts put many rows into
         ' each INSERT, which keeps the number of statements sent one by one small.
-        startInfo.Arguments = "--no-defaults --comments=False --default-character-set=utf8 --max_allowed_packet=4M --host=" & L_host & " --extended-insert=true --user=" & L_user & "  --password=" & L_pw & " --quote-names=FALSE --create-options=FALSE --port=" & L_port & " " & L_db & " data"
+        ' The password goes in the environment, where other users' process lists do not show it.
+        startInfo.Arguments = "--no-defaults --comments=False --default-character-set=utf8 --max_allowed_packet=4M --host=" & QuoteArg(L_host) & " --extended-insert=true --user=" & QuoteArg(L_user) & " --quote-names=FALSE --create-options=FALSE --port=" & L_port & " " & QuoteArg(L_db) & " data"
+        startInfo.EnvironmentVariables("MYSQL_PWD") = L_pw
 
         startInfo.WindowStyle = ProcessWindowStyle.Minimized
         startInfo.FileName = cmd
@@ -169,6 +180,7 @@ Module data
 
         startInfo.ErrorDialog = False
         Dim proc As New Process
+        Dim erreur As Exception = Nothing
 
         Try
 
@@ -181,16 +193,18 @@ Module data
             ' With asynchronous output reading, this parameterless wait also waits for the end of
             ' the output stream, so every line is written before the Flush and Close below.
             proc.WaitForExit()
+            If proc.ExitCode <> 0 Then Throw New Exception(proc.StandardError.ReadToEnd())
         Catch ex As Exception
             log.Log("Erreur chargement iniial data !!!" & Chr(13) & ex.ToString)
 
             ff = "a"
-
+            erreur = ex
         End Try
 
         OutputStream1.Flush()
         OutputStream1.Close()
         proc.Close()
+        If erreur IsNot Nothing Then Throw erreur
     End Sub
     ''' <summary>
     ''' A Nothing line marks the end of the stream and is skipped. Each line is encoded with the
@@ -233,7 +247,7 @@ Module data
             cmd.ExecuteNonQuery()
 
 
-            Create_Data()
+            If Not Create_Data() Then Throw New Exception("Create_Data")
             cmdSQl = "LOCK TABLES data WRITE;"
             cmd = New Odbc.OdbcCommand(cmdSQl, db_D)
             cmd.ExecuteNonQuery()
@@ -243,7 +257,8 @@ Module data
             For i = 1 To UBound(Lignes)
                 Try
                     ' With autocommit off, each INSERT is committed on its own. A statement that
-                    ' fails is skipped, its rows are missing from the copy, and the loop goes on.
+                    ' fails is logged and skipped, its rows are missing from the copy, and the loop
+                    ' goes on.
                     cmdSQl = "SET autocommit=0;"
                     cmd = New Odbc.OdbcCommand(cmdSQl, db_D)
                     cmd.ExecuteNonQuery()
@@ -260,6 +275,7 @@ Module data
                     cmd = New Odbc.OdbcCommand(cmdSQl, db_D)
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
+                    log.Log("Erreur chargement initial data !!!" & Chr(13) & ex.ToString)
                 End Try
                 GC.Collect()
             Next
@@ -269,7 +285,7 @@ Module data
             cmd.ExecuteNonQuery()
 
             ' If the loaded rows hold a duplicate tstamp, this fails, and the Catch skips the
-            ' index and the disconnect.
+            ' index.
             cmdSQl = "ALTER TABLE data ADD PRIMARY KEY(tstamp);"
             cmd = New Odbc.OdbcCommand(cmdSQl, db_D)
             cmd.ExecuteNonQuery()
@@ -278,20 +294,15 @@ Module data
             cmd = New Odbc.OdbcCommand(cmdSQl, db_D)
             cmd.ExecuteNonQuery()
 
-            D_DéConnexion_DB()
         Catch ex As Exception
-
+            log.Log("Erreur chargement initial data !!!" & Chr(13) & ex.ToString)
+            Throw
         Finally
-            ' The reader is closed whether or not the import failed.
+            ' The reader and the connection are closed whether or not the import failed.
             s.Close()
-
+            D_DéConnexion_DB()
         End Try
 
 
-        ' Lance le programme demande  
-
-        CopieDB.PB2.Image = Global.CopieDBNew.My.Resources.Resources.led_vert
-        ' The minimaxi copy starts whatever the outcome above.
-        CopieDB.NouvelleTable("minimaxi")
     End Sub
 End Module

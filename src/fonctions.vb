@@ -52,10 +52,10 @@ Module Fonctions
 
         Try
             FileOpen(2, Fichier, OpenMode.Append)
+            PrintLine(2, Ligne)
+            FileClose(2)
         Catch ex As Exception
         End Try
-        PrintLine(2, Ligne)
-        FileClose(2)
     End Sub
 
     ''' <summary>

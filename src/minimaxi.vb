@@ -93,19 +93,24 @@ Module minimaxi
         RestoreBackup()
     End Sub
     ''' <summary>
-    ''' Restarts CopieDB.Timer1 before setting fin_2. Like the data worker, this runs even when
-    ''' DoWork threw.
+    ''' Restarts CopieDB.Timer1 before setting fin_2. Like the data worker, this runs on the
+    ''' window's thread, and when DoWork threw it shows the failure and stops the chain.
     ''' </summary>
     Public Sub Bgw1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles Bgw1.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            CopieDB.MaJ_Statut("Échec du chargement initial de la table minimaxi, voir les logs", Color.Red)
+            Exit Sub
+        End If
         CopieDB.Timer1.Start()
         fin_2 = True
         Application.DoEvents()
-
+        ' Lance le programme demande
+        CopieDB.NouvelleTable("alldata")
     End Sub
 
     ''' <summary>
     ''' Dumps the Minimaxi table into I_Repert\minimaxi.sql. A failed delete is ignored because the
-    ''' writer overwrites the file.
+    ''' writer overwrites the file. A failed dump is logged and thrown once the file is closed.
     ''' </summary>
     Private Sub CreateBackup()
         Dim FichierSQL As String
@@ -126,8 +131,10 @@ Module minimaxi
         Dim startInfo As New ProcessStartInfo(cmd)
 
         ' The packet limit here is 1G, against 4M for the data dump.
+        ' The password goes in the environment, as for the data dump.
         startInfo.Arguments =
-            "--no-defaults --comments=False --default-character-set=utf8 --max_allowed_packet=1G --host=" & L_host & " --extended-insert=true --user=" & L_user & "  --password=" & L_pw & " --quote-names=FALSE --create-options=FALSE --port=" & L_port & " " & L_db & " Minimaxi"
+            "--no-defaults --comments=False --default-character-set=utf8 --max_allowed_packet=1G --host=" & QuoteArg(L_host) & " --extended-insert=true --user=" & QuoteArg(L_user) & " --quote-names=FALSE --create-options=FALSE --port=" & L_port & " " & QuoteArg(L_db) & " Minimaxi"
+        startInfo.EnvironmentVariables("MYSQL_PWD") = L_pw
 
         startInfo.WindowStyle = ProcessWindowStyle.Minimized
         startInfo.FileName = cmd
@@ -139,6 +146,7 @@ Module minimaxi
 
         startInfo.ErrorDialog = False
         Dim proc As New Process
+        Dim erreur As Exception = Nothing
 
         Try
 
@@ -148,13 +156,17 @@ Module minimaxi
             proc.Start()
             proc.BeginOutputReadLine()
             proc.WaitForExit()
+            If proc.ExitCode <> 0 Then Throw New Exception(proc.StandardError.ReadToEnd())
         Catch ex As Exception
+            log.Log("Erreur chargement initial minimaxi !!!" & Chr(13) & ex.ToString)
             ff = "a"
+            erreur = ex
         End Try
 
         OutputStream1.Flush()
         OutputStream1.Close()
         proc.Close()
+        If erreur IsNot Nothing Then Throw erreur
     End Sub
     ''' <summary>
     ''' Same re-encoding as in data.vb: ANSI bytes decoded as UTF-8, and Nothing ends the stream.
@@ -172,7 +184,8 @@ Module minimaxi
     End Sub
     ''' <summary>
     ''' There is no DROP here. An existing minimaxi keeps its rows, and any imported INSERT with a
-    ''' tstamp already present fails on the primary key and is skipped by the per-statement Catch.
+    ''' tstamp already present fails on the primary key and is logged and skipped by the
+    ''' per-statement Catch. The primary key and the date indexes come from Create_MiniMaxi.
     ''' </summary>
     Private Sub RestoreBackup()
         Dim datafile As String = I_Repert & "\\minimaxi.sql"
@@ -186,7 +199,7 @@ Module minimaxi
         Try
             D_Connexion_DB()
 
-            Create_MiniMaxi()
+            If Not Create_MiniMaxi() Then Throw New Exception("Create_MiniMaxi")
 
             Dim cmdSQl As String = "LOCK TABLES minimaxi WRITE;"
             cmd = New Odbc.OdbcCommand(cmdSQl, db_D)
@@ -213,6 +226,7 @@ Module minimaxi
                     cmd = New Odbc.OdbcCommand(cmdSQl, db_D)
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
+                    log.Log("Erreur chargement initial minimaxi !!!" & Chr(13) & ex.ToString)
                 End Try
                 GC.Collect()
             Next
@@ -221,23 +235,16 @@ Module minimaxi
             cmd = New Odbc.OdbcCommand(cmdSQl, db_D)
             cmd.ExecuteNonQuery()
 
-            cmdSQl = "ALTER TABLE minimaxi ADD PRIMARY KEY(tstamp);"
+            cmdSQl = "CREATE INDEX ix_AMJ ON minimaxi (annee, mois, jour) ;"
             cmd = New Odbc.OdbcCommand(cmdSQl, db_D)
             cmd.ExecuteNonQuery()
-
-            cmdSQl = "CREATE INDEX ix_AMJ ON minimaxi (amj) ;"
-            cmd = New Odbc.OdbcCommand(cmdSQl, db_D)
-            cmd.ExecuteNonQuery()
-            D_DéConnexion_DB()
         Catch ex As Exception
-
+            log.Log("Erreur chargement initial minimaxi !!!" & Chr(13) & ex.ToString)
+            Throw
         Finally
-            ' The reader is closed whether or not the import failed.
+            ' The reader and the connection are closed whether or not the import failed.
             s.Close()
-
+            D_DéConnexion_DB()
         End Try
-
-        ' Lance le programme demande  
-        CopieDB.NouvelleTable("alldata")
     End Sub
 End Module

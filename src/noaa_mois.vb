@@ -105,25 +105,35 @@ Public Module Noaa_mois
         Return True
     End Function
 
-    Public WithEvents Bgw1 As New System.ComponentModel.BackgroundWorker
+    Public WithEvents Bgw1 As New System.ComponentModel.BackgroundWorker With {.WorkerReportsProgress = True}
 
     ''' <summary>
     ''' RestoreBackup reads the file CreateBackup writes, so the two calls must stay in this order.
+    ''' The LED is set by Bgw1_ProgressChanged, on the window's thread.
     ''' </summary>
     Public Sub Bgw1_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles Bgw1.DoWork
 
-        CopieDB.PB2.Image = My.Resources.led_rouge
-        Application.DoEvents()
+        Bgw1.ReportProgress(0)
 
         CreateBackup()
         RestoreBackup()
 
     End Sub
 
+    Public Sub Bgw1_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles Bgw1.ProgressChanged
+        CopieDB.PB2.Image = My.Resources.led_rouge
+        Application.DoEvents()
+    End Sub
+
     ''' <summary>
-    ''' Unlike noaa_jour, this only sets the end flag and status text.
+    ''' Unlike noaa_jour, this only sets the end flag and status text. When the dump or the restore
+    ''' failed, it shows the failure instead, and fin_5 stays False.
     ''' </summary>
     Public Sub Bgw1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles Bgw1.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            CopieDB.MaJ_Statut("Échec du chargement initial de la table noaa_mois, voir les logs", Color.Red)
+            Exit Sub
+        End If
 
         fin_5 = True
         Statut_Text = "Chargement initial terminé"
@@ -156,8 +166,10 @@ Public Module Noaa_mois
 
         ' Extended inserts give one statement per block of rows. The restore relies on that when
         ' it splits on INSERT.
-        startInfo.Arguments = "--no-defaults --comments=False --default-character-set=utf8 --max_allowed_packet=1G --host=" & L_host & " --extended-insert=true --user=" & L_user & "  --password=" & L_pw & _
-              " --quote-names=FALSE --create-options=FALSE --port=" & L_port & " " & (L_db & " noaa_mois")
+        ' The password goes in the environment, as for the data dump.
+        startInfo.Arguments = "--no-defaults --comments=False --default-character-set=utf8 --max_allowed_packet=1G --host=" & QuoteArg(L_host) & " --extended-insert=true --user=" & QuoteArg(L_user) & _
+              " --quote-names=FALSE --create-options=FALSE --port=" & L_port & " " & (QuoteArg(L_db) & " noaa_mois")
+        startInfo.EnvironmentVariables("MYSQL_PWD") = L_pw
         startInfo.WindowStyle = ProcessWindowStyle.Minimized
         startInfo.FileName = pathCmd
         startInfo.RedirectStandardError = True
@@ -169,6 +181,7 @@ Public Module Noaa_mois
         startInfo.ErrorDialog = False
 
         Dim DumpProcess As New Process()
+        Dim erreur As Exception = Nothing
 
         Try
             DumpProcess.StartInfo = startInfo
@@ -180,14 +193,19 @@ Public Module Noaa_mois
             ' The parameterless WaitForExit also waits for the last asynchronous output line, so
             ' closing the writer next loses nothing.
             DumpProcess.WaitForExit()
+            If DumpProcess.ExitCode <> 0 Then Throw New Exception(DumpProcess.StandardError.ReadToEnd())
 
         Catch ex As Exception
+            log.Log("Erreur chargement initial noaa_mois !!!" & vbCr & ex.ToString)
             ff = "a"
+            erreur = ex
         End Try
-        ' Runs even when the start failed, leaving an empty dump file.
+        ' Runs even when the start failed; the error is thrown once the file is closed, so
+        ' RestoreBackup does not run.
         OutputStream1.Flush()
         OutputStream1.Close()
         DumpProcess.Close()
+        If erreur IsNot Nothing Then Throw erreur
 
     End Sub
     Private Sub OnDataReceived1(ByVal Sender As Object, ByVal e As DataReceivedEventArgs)
@@ -232,14 +250,14 @@ Public Module Noaa_mois
                 cmd = New OdbcCommand(Sql, db_D)
                 cmd.ExecuteNonQuery()
 
-                Create_NOAA_Mois()
+                If Not Create_NOAA_Mois() Then Throw New Exception("Create_NOAA_Mois")
 
                 Sql = "LOCK TABLES noaa_mois WRITE;"
                 cmd = New OdbcCommand(Sql, db_D)
                 cmd.ExecuteNonQuery()
 
                 ' Autocommit is off and each block is committed alone, so one failing block does
-                ' not undo the others.
+                ' not undo the others. A failing block is logged.
                 For j = 1 To UBound(aText)
                     Try
                         Sql = "SET autocommit=0;"
@@ -264,6 +282,7 @@ Public Module Noaa_mois
                         cmd.ExecuteNonQuery()
 
                     Catch ex As Exception
+                        log.Log("Erreur chargement initial noaa_mois !!!" & vbCr & ex.ToString)
                     End Try
                     GC.Collect()
                 Next
@@ -272,15 +291,14 @@ Public Module Noaa_mois
                 cmd = New OdbcCommand(Sql, db_D)
                 cmd.ExecuteNonQuery()
 
-                Sql = "ALTER TABLE noaa_mois ADD PRIMARY KEY(tstamp);"
-                cmd = New OdbcCommand(Sql, db_D)
-                cmd.ExecuteNonQuery()
-
-                Sql = "CREATE INDEX ix_AM ON noaa_mois (am) ;"
+                ' The primary key comes from Create_NOAA_Mois.
+                Sql = "CREATE INDEX ix_AM ON noaa_mois (annee, mois) ;"
                 cmd = New OdbcCommand(Sql, db_D)
                 cmd.ExecuteNonQuery()
 
             Catch ex As Exception
+                log.Log("Erreur chargement initial noaa_mois !!!" & vbCr & ex.ToString)
+                Throw
             End Try
 
         Finally

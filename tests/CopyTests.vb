@@ -8,8 +8,8 @@ Public Class CopyTests
     ''' <summary>Rows newer than the target's newest in data and alldata, and new values in every row of the others.</summary>
     Private Shared Sub NewSourceRows()
         Sql("meteo", "INSERT INTO data (tstamp, recdateTZ, AMJ) VALUES (1700000900, 202311142328, 20231114);" &
-            "INSERT INTO alldata (tstamp, DateTime, T) VALUES (1700000900, '2023-11-14 22:28:20', 10.7);" &
-            "UPDATE minimaxi SET t_out_maxi = 16.1; UPDATE noaa_jour SET Max_T = 16.1; UPDATE noaa_mois SET Max_T = 30.5;")
+            "INSERT INTO alldata (tstamp, DateTime, T, UV) VALUES (1700000900, '2023-11-14 22:28:20', 10.7, 1.5);" &
+            "UPDATE minimaxi SET t_out_maxi = 16.1, UV_maxi = NULL; UPDATE noaa_jour SET Max_T = 16.1; UPDATE noaa_mois SET Max_T = 30.5;")
     End Sub
 
     <Fact>
@@ -23,7 +23,9 @@ Public Class CopyTests
     <Fact>
     Public Sub TestSourceWithAWrongPasswordSaysTheConnectionFailed()
         Dim form = FilledForm("mauvais")
-        Assert.StartsWith("Connection KO, paramètres locaux invalides", BoxAfter(AddressOf form.Test.PerformClick))
+        Dim box = BoxAfter(AddressOf form.Test.PerformClick)
+        Assert.StartsWith("Connection KO, paramètres locaux invalides", box)
+        Assert.DoesNotContain("mauvais", box)
         Assert.Contains("Connection KO, paramètres invalides", File.ReadAllText(COPY_LOG.Replace("\", "/")))
         form.pw.Text = "meteo"
         Assert.Equal("Connection ok", BoxAfter(AddressOf form.Test.PerformClick))
@@ -35,23 +37,56 @@ Public Class CopyTests
         Assert.Equal("Connection ok", BoxAfter(AddressOf form.Dtest.PerformClick))
     End Sub
 
+    ''' <summary>Started as the automatic start starts it, without the timer that Démarrer starts.</summary>
     <Fact>
     Public Sub FirstStartCopiesEveryTableIntoTheEmptyTarget()
         ResetDatabases()
         Dim form = FilledForm()
         AllTablesReady(False)
+        form.Timer1.Stop()
         Dim seen = Boxes.Count
-        form.DémarreToolStripMenuItem.PerformClick()
+        form.Lance()
         Assert.True(WaitFor(Function() GlobalVariables.fin_5, 120), "the copy of noaa_mois did not end")
         For Each table In Tables
             Assert.Equal(table & " " & Sql("meteo", "SELECT tstamp FROM " & table & " ORDER BY 1"),
                          table & " " & Sql("meteo_cible", "SELECT tstamp FROM " & table & " ORDER BY 1"))
         Next
         Assert.Equal(Tables.Select(Function(t) "La table " & t & " va être créée"), Boxes.Skip(seen))
+        Assert.Equal("data ix_AMJ|minimaxi ix_AMJ|noaa_jour ix_AMJ|noaa_mois ix_AM", Sql("meteo_cible",
+            "SELECT GROUP_CONCAT(DISTINCT table_name, ' ', index_name ORDER BY table_name SEPARATOR '|') FROM information_schema.statistics WHERE table_schema = 'meteo_cible' AND index_name LIKE 'ix\\_AM%'"))
+        Assert.True(form.Timer1.Enabled)
         ' The timer's next transfer is committed: another connection sees its rows.
         NewSourceRows()
         form.Secheure(2)
         Assert.Equal({4, 4}, {Count("meteo_cible", "data"), Count("meteo_cible", "alldata")})
+        form.ArrêtToolStripMenuItem.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub FirstStartWithAWrongSourcePasswordCreatesNoTableAndSaysSo()
+        ResetDatabases()
+        Dim form = FilledForm("mauvais")
+        AllTablesReady(False)
+        form.DémarreToolStripMenuItem.PerformClick()
+        Assert.True(WaitFor(Function() form.Statut.Text.StartsWith("Échec du chargement initial de la table data")), form.Statut.Text)
+        Assert.Equal("", Sql("meteo_cible", "SHOW TABLES"))
+        Assert.False(GlobalVariables.fin_1)
+        form.ArrêtToolStripMenuItem.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub FirstStartAnsweredCancelCopiesNothing()
+        ResetDatabases()
+        Dim form = FilledForm()
+        AllTablesReady(False)
+        Answer = DialogResult.Cancel
+        Try
+            form.DémarreToolStripMenuItem.PerformClick()
+        Finally
+            Answer = DialogResult.OK
+        End Try
+        Assert.True(GlobalVariables.fin_1)
+        Assert.Equal("", Sql("meteo_cible", "SHOW TABLES"))
         form.ArrêtToolStripMenuItem.PerformClick()
     End Sub
 
@@ -66,6 +101,7 @@ Public Class CopyTests
         Assert.Equal("14.8" & vbLf & "16.1", Sql("meteo_cible", "SELECT t_out_maxi FROM minimaxi ORDER BY tstamp"))
         Assert.Equal("14.8" & vbLf & "16.1", Sql("meteo_cible", "SELECT Max_T FROM noaa_jour ORDER BY Tstamp"))
         Assert.Equal("29.3" & vbLf & "30.5", Sql("meteo_cible", "SELECT Max_T FROM noaa_mois ORDER BY Tstamp"))
+        Assert.Equal("1.5", Sql("meteo_cible", "SELECT UV FROM alldata WHERE tstamp = 1700000900"))
         Assert.Equal({"1700000900", "1700000900", "1700000900"}, {form.L_LastTS_Data.Text, form.D_LastTS_Data.Text, form.D_LastTS_Alldata.Text})
         Assert.True(form.Timer1.Enabled)
         form.ArrêtToolStripMenuItem.PerformClick()

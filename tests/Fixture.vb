@@ -12,6 +12,8 @@ Module Fixture
     Public ReadOnly Tables As String() = {"data", "minimaxi", "alldata", "noaa_jour", "noaa_mois"}
     ''' <summary>The texts of the message boxes answered so far, the newest last.</summary>
     Public ReadOnly Boxes As New List(Of String)
+    ''' <summary>The button that the answerer presses on the message boxes.</summary>
+    Public Answer As DialogResult = DialogResult.OK
     Private answerer As Thread
 
     ''' <summary>Runs SQL as the server's root user with the mariadb client; returns its output.</summary>
@@ -93,7 +95,7 @@ Module Fixture
         Return Boxes(Boxes.Count - 1)
     End Function
 
-    ''' <summary>Presses OK on every dialog the program opens, on whatever thread, and keeps the texts of its message boxes.</summary>
+    ''' <summary>Presses Answer on every message box and OK on every other dialog that the program opens, on whatever thread, and keeps the texts of its message boxes.</summary>
     Private Sub AnswerDialogs()
         Dim answered As New HashSet(Of Form)
         Dim box = GetType(MessageBox).GetNestedType("MessageBoxForm", BindingFlags.NonPublic)
@@ -107,7 +109,7 @@ Module Fixture
                         SyncLock Boxes
                             Boxes.Add(CStr(text.GetValue(dialog)))
                         End SyncLock
-                        dialog.BeginInvoke(New MethodInvoker(Sub() dialog.DialogResult = DialogResult.OK))
+                        dialog.BeginInvoke(New MethodInvoker(Sub() dialog.DialogResult = Answer))
                     Else
                         dialog.BeginInvoke(New MethodInvoker(Sub() dialog.AcceptButton.PerformClick()))
                     End If

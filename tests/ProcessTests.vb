@@ -47,10 +47,23 @@ Public Class ProcessTests
     End Sub
 
     <Fact>
+    Public Sub TrayDoubleClickHidesAndShowsTheWindow()
+        Assert.True(EndsAfter(NewHome(), Sub(window)
+                                             Dim icon = TrayIcon(window)
+                                             Run("xdotool", "mousemove " & icon & " click --repeat 2 --delay 80 1 sleep 1")
+                                             Assert.DoesNotContain(window, Windows())
+                                             Run("xdotool", "mousemove " & icon & " click --repeat 2 --delay 80 1 sleep 1")
+                                             Assert.Contains(window, Windows())
+                                             Run("wmctrl", "-i -c " & window)
+                                         End Sub))
+    End Sub
+
+    <Fact>
     Public Sub CloseBoxEndsTheProgramWithALogLine()
         Dim home = NewHome()
         Assert.True(EndsAfter(home, Sub(window) Run("wmctrl", "-i -c " & window)))
         Assert.Matches("Arrêt \S+ le \d", File.ReadAllText(Path.Combine(home, "COPY2SQL.LOG")))
+        Assert.StartsWith("2.0.0", File.ReadAllText(Path.Combine(home, "COPY2SQL.DB")))
     End Sub
 
     <Fact>

@@ -13,6 +13,7 @@ Public Class WindowTests
     Public Sub NextStartReadsTheSavedSettingsAndListsTheDrivers()
         Dim form = FilledForm()
         form.NumUD.Value = 7
+        form.MiniMaxiChk.Checked = False
         form.Sauve_ini()
         Dim nextStart As New CopieDB()
         nextStart.Show()
@@ -22,7 +23,7 @@ Public Class WindowTests
         Assert.Equal({"127.0.0.1", "meteo", "meteo", "meteo_cible", "data", Work, Stubs},
                      {nextStart.host.Text, nextStart.pw.Text, nextStart.database.Text, nextStart.Ddatabase.Text, nextStart.table.Text, nextStart.NomRep.Text, nextStart.RepMy.Text})
         Assert.Equal(7D, nextStart.NumUD.Value)
-        Assert.True(nextStart.NOAAChk.Checked)
+        Assert.Equal({False, True}, {nextStart.MiniMaxiChk.Checked, nextStart.NOAAChk.Checked})
         Assert.Equal("minimaxi", nextStart.LabLMinimaxi.Text)
         nextStart.Hide()
     End Sub
