@@ -63,4 +63,17 @@ Partial Public Class CopieDB
     Private components As System.ComponentModel.IContainer
 #End Region
 
+    Public Structure Msg
+        Public hWnd As Integer
+        Public MESSAGE As Integer
+        Public wParam As Integer
+        Public lParam As Integer
+        Public time As Integer
+        Public pt As CopieDB.POINTAPI
+    End Structure
+
+    Public Structure POINTAPI
+        Public X As Integer
+        Public Y As Integer
+    End Structure
 End Class
