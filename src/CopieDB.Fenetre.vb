@@ -86,7 +86,7 @@ Partial Public Class CopieDB
     ''' them. The End that follows runs for every close reason but Application.Exit, whose callers
     ''' end the process with their own End.
     ''' </summary>
-    Public Sub Formexe_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Public Sub CopieDB_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If e.CloseReason = CloseReason.UserClosing Then
             Try
                 ' My.Application.Deployment throws when the program is not deployed through
@@ -106,7 +106,7 @@ Partial Public Class CopieDB
         If e.CloseReason <> CloseReason.ApplicationExitCall Then End
     End Sub
 
-    Private Sub NotifyIcon1_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NotifyIcon2.MouseClick
+    Private Sub NotifyIcon2_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NotifyIcon2.MouseClick
         With Me
             Select Case .Visible
                 Case True
@@ -118,7 +118,7 @@ Partial Public Class CopieDB
         End With
     End Sub
 
-    Private Sub NotifyIcon1_DoubleClick(ByVal Sender As Object, e As System.EventArgs) Handles NotifyIcon2.DoubleClick
+    Private Sub NotifyIcon2_DoubleClick(ByVal Sender As Object, e As System.EventArgs) Handles NotifyIcon2.DoubleClick
         'Lance Programme depuis le menu dans la Tray 
         With Me
             Select Case .Visible
@@ -132,7 +132,7 @@ Partial Public Class CopieDB
     ''' <summary>
     ''' Minimizing hides the form, and the tray icon becomes the only way back to it.
     ''' </summary>
-    Private Sub Formexe_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
+    Private Sub CopieDB_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         Select Case Me.WindowState      'GET FORMS LATEST STATE
             Case System.Windows.Forms.FormWindowState.Minimized ' If minimized -
                 Me.Hide()                                     ' hide it
@@ -237,7 +237,7 @@ Partial Public Class CopieDB
         NotifyIcon2.Text = "Contrôle Alarmes Météo"
         NotifyIcon2.Visible = False
     End Sub
-    Private Sub NotifyIcon2_DoubleClick(ByVal Sender As Object, e As System.EventArgs) Handles MenuItem2.Click
+    Private Sub Montrer_Click(ByVal Sender As Object, e As System.EventArgs) Handles MenuItem2.Click
         Me.Activate()
         NotifyIcon2.Visible = False
         Me.Show()
@@ -365,7 +365,7 @@ Partial Public Class CopieDB
     Private Sub D_driver_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Ddriver.SelectedIndexChanged
         D_drv = Ddriver.SelectedItem.ToString()
     End Sub
-    Private Sub NumUD_SelectedIndexChanged(sender As Object, e As EventArgs) Handles NumUD.ValueChanged
+    Private Sub NumUD_ValueChanged(sender As Object, e As EventArgs) Handles NumUD.ValueChanged
         I_NumUD = Convert.ToInt16(NumUD.Value)
         ' The interval is entered in minutes and kept in seconds, so 5 gives 300.
         xInit = Convert.ToInt32(NumUD.Value) * 60

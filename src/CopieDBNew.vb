@@ -234,7 +234,7 @@ Partial Public Class CopieDB
                 Readerdata.Read()
                 ' When no row matches, Read returns False and reading the column throws. That
                 ' exception is how a missing table is detected.
-                Dim last_tstamp_data As String = Readerdata("table_name").ToString
+                Dim table_name As String = Readerdata("table_name").ToString
 
                 D_DéConnexion_DB()
                 Return True
@@ -282,7 +282,7 @@ Partial Public Class CopieDB
             Reader = cmd.ExecuteReader
             Try
                 Reader.Read()
-                Dim last_tstamp_data As String = Reader("table_name").ToString
+                Dim table_name As String = Reader("table_name").ToString
                 Reader.Close()
 
 

@@ -222,9 +222,9 @@ Public Module noaa_jour
                         ' Split dropped the keyword, so it is put back here.
                         Sql = "INSERT " & aText(j)
 
-                        Dim int As Integer = InStr(Sql, "/*")
-                        If int > 0 Then
-                            Sql = Sql.Substring(0, int - 1)
+                        Dim pos As Integer = InStr(Sql, "/*")
+                        If pos > 0 Then
+                            Sql = Sql.Substring(0, pos - 1)
                         End If
 
                         cmd = New OdbcCommand(Sql, db_D)

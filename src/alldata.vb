@@ -157,8 +157,8 @@ Handles Bgw1.RunWorkerCompleted
             Dim ss As String
             ss = e.Data
 
-            Dim uses As Byte() = System.Text.Encoding.Default.GetBytes(ss)
-            ss = System.Text.Encoding.UTF8.GetString(uses)
+            Dim b1 As Byte() = System.Text.Encoding.Default.GetBytes(ss)
+            ss = System.Text.Encoding.UTF8.GetString(b1)
 
             OutputStream1.WriteLine(ss)
         End If

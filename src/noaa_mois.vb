@@ -267,11 +267,11 @@ Public Module Noaa_mois
                         ' The separator was removed by Split and is restored here.
                         Sql = "INSERT " & aText(j)
 
-                        ' InStr counts from 1, hence int - 1. The cut removes the mysqldump
+                        ' InStr counts from 1, hence pos - 1. The cut removes the mysqldump
                         ' comments that follow the rows.
-                        Dim int As Integer = InStr(Sql, "/*")
-                        If int > 0 Then
-                            Sql = Sql.Substring(0, int - 1)
+                        Dim pos As Integer = InStr(Sql, "/*")
+                        If pos > 0 Then
+                            Sql = Sql.Substring(0, pos - 1)
                         End If
 
                         cmd = New OdbcCommand(Sql, db_D)
