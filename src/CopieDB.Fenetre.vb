@@ -188,9 +188,7 @@ Partial Public Class CopieDB
         Me.Hide()
     End Sub
     Private Sub VisualiseToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles VisualiseToolStripMenuItem.Click
-        Dim Prog As Integer
-        Const Sortie As AppWinStyle = AppWinStyle.MaximizedFocus
-        Prog = Shell("notepad.exe " & COPY_LOG, Sortie)
+        Shell("notepad.exe " & COPY_LOG, AppWinStyle.MaximizedFocus)
     End Sub
     Private Sub EffaceToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EffaceToolStripMenuItem.Click
         If My.Computer.FileSystem.FileExists(COPY_LOG) Then
@@ -204,9 +202,9 @@ Partial Public Class CopieDB
         ' message in the catch covers.
         Try
             Dim Msg As String
-            Msg = "Application: " + My.Application.Info.AssemblyName.ToString + vbCrLf
+            Msg = "Application: " + My.Application.Info.AssemblyName + vbCrLf
             Msg = Msg + "Version: " + My.Application.Deployment.CurrentVersion.ToString + vbCrLf
-            Msg = Msg + "Path: " + Application.StartupPath.ToString + vbCrLf
+            Msg = Msg + "Path: " + Application.StartupPath + vbCrLf
             Msg = Msg + "Company: " + Application.CompanyName + vbCrLf
             Msg = Msg + "Product: " + Application.ProductName + vbCrLf
             MessageBox.Show(Msg)
@@ -266,19 +264,18 @@ Partial Public Class CopieDB
         ArrêtToolStripMenuItem.Enabled = True
     End Sub
     Private Function L_valide_entree_db() As Boolean
-        Dim res As MsgBoxResult
         ' pas de table 
         If (host.Text = "") Then
-            res = MsgBox("Aucun host local sélectionné", MsgBoxStyle.Critical, "Erreur")
+            MsgBox("Aucun host local sélectionné", MsgBoxStyle.Critical, "Erreur")
             Return False
         End If
 
         If (Port.Text = "") Then
-            res = MsgBox("Aucun port local sélectionné", MsgBoxStyle.Critical, "Erreur")
+            MsgBox("Aucun port local sélectionné", MsgBoxStyle.Critical, "Erreur")
             Return False
         End If
         If (user.Text = "") Then
-            res = MsgBox("Aucun utilisateur local sélectionné", MsgBoxStyle.Critical, "Erreur")
+            MsgBox("Aucun utilisateur local sélectionné", MsgBoxStyle.Critical, "Erreur")
             Return False
         End If
         ' Port is only checked for being non-empty, not for being a number, and the password may
@@ -289,16 +286,16 @@ Partial Public Class CopieDB
             ' exception is the check.
             x = driver.SelectedItem.ToString
         Catch ex As Exception
-            res = MsgBox("Aucun pilote local sélectionné", MsgBoxStyle.Critical, "Erreur")
+            MsgBox("Aucun pilote local sélectionné", MsgBoxStyle.Critical, "Erreur")
             Return False
         End Try
         If (database.Text = "") Then
-            res = MsgBox("Aucune base de données locale sélectionnée", MsgBoxStyle.Critical, "Erreur")
+            MsgBox("Aucune base de données locale sélectionnée", MsgBoxStyle.Critical, "Erreur")
             Return False
         End If
         ' local table 
         If (table.Text = "") Then
-            res = MsgBox("Aucune table locale sélectionnée", MsgBoxStyle.Critical, "Erreur")
+            MsgBox("Aucune table locale sélectionnée", MsgBoxStyle.Critical, "Erreur")
             Return False
         End If
         ' The globals are copied only after every check has passed, so a rejected entry leaves the
@@ -320,27 +317,27 @@ Partial Public Class CopieDB
         ' base distante 
 
         If (Dhost.Text = "") Then
-            res = MsgBox("Aucun host distant sélectionné", MsgBoxStyle.Critical, "Erreur")
+            MsgBox("Aucun host distant sélectionné", MsgBoxStyle.Critical, "Erreur")
             Return False
         End If
         If (Dport.Text = "") Then
-            res = MsgBox("Aucun port distant sélectionné", MsgBoxStyle.Critical, "Erreur")
+            MsgBox("Aucun port distant sélectionné", MsgBoxStyle.Critical, "Erreur")
             Return False
         End If
         If (Duser.Text = "") Then
-            res = MsgBox("Aucun utilisateur distant sélectionné", MsgBoxStyle.Critical, "Erreur")
+            MsgBox("Aucun utilisateur distant sélectionné", MsgBoxStyle.Critical, "Erreur")
             Return False
         End If
         Try
             Dim x As String
             x = Ddriver.SelectedItem.ToString
         Catch ex As Exception
-            res = MsgBox("Aucun pilote distant sélectionné", MsgBoxStyle.Critical, "Erreur")
+            MsgBox("Aucun pilote distant sélectionné", MsgBoxStyle.Critical, "Erreur")
             Return False
         End Try
         ' The remote side has no table check, unlike the local one.
         If (Ddatabase.Text = "") Then
-            res = MsgBox("Aucune base de données distante sélectionnée", MsgBoxStyle.Critical, "Erreur")
+            MsgBox("Aucune base de données distante sélectionnée", MsgBoxStyle.Critical, "Erreur")
             Return False
         End If
 
@@ -383,9 +380,7 @@ Partial Public Class CopieDB
                 ' OpenSubKey returns Nothing when the key is absent, so the call throws, is
                 ' caught, and that view adds no drivers.
                 list = Registry.LocalMachine.OpenSubKey(key32).GetValueNames
-                For Each Values As String In list
-                    Dim monpilote As String
-                    monpilote = Values
+                For Each monpilote As String In list
                     ' Only driver names starting with "My" are offered in both lists.
                     If monpilote.Substring(0, 2) = "My" Then
                         driver.Items.Add(monpilote)
@@ -399,9 +394,7 @@ Partial Public Class CopieDB
         Try
             key32 = "SOFTWARE\ODBC\ODBCINST.INI\ODBC Drivers"
             list = Registry.LocalMachine.OpenSubKey(key32).GetValueNames
-            For Each Values As String In list
-                Dim monpilote As String
-                monpilote = Values
+            For Each monpilote As String In list
                 If monpilote.Substring(0, 2) = "My" Then
                     driver.Items.Add(monpilote)
                     Ddriver.Items.Add(monpilote)

@@ -9,7 +9,7 @@ Partial Public Class CopieDB
         If FolderBrowserDialog1.ShowDialog(Me) = DialogResult.OK Then
             ' Backslashes are doubled, for example C:\meteo becomes C:\\meteo. I_Repert is set
             ' only here; editing NomRep by hand does not change it.
-            NomRep.Text = FolderBrowserDialog1.SelectedPath.ToString.Replace("\", "\\")
+            NomRep.Text = FolderBrowserDialog1.SelectedPath.Replace("\", "\\")
             I_Repert = NomRep.Text
         End If
     End Sub
@@ -22,7 +22,7 @@ Partial Public Class CopieDB
         If FolderBrowserDialog2.ShowDialog(Me) = DialogResult.OK Then
             ' Same doubling as for NomRep. Unlike NomRep, RepMy also updates I_MyRep when edited
             ' by hand.
-            RepMy.Text = FolderBrowserDialog2.SelectedPath.ToString.Replace("\", "\\")
+            RepMy.Text = FolderBrowserDialog2.SelectedPath.Replace("\", "\\")
             I_MyRep = RepMy.Text
         End If
     End Sub
@@ -294,7 +294,6 @@ Partial Public Class CopieDB
                     Reader.Close()
                     Return False
                 End If
-                Dim cancel As Boolean = True
                 NotifyIcon2.Dispose()
                 Try
                     ' Removes the tray icon explicitly, so no stale icon remains after the forced
@@ -370,7 +369,6 @@ Partial Public Class CopieDB
             Application.DoEvents()
             Return True
         Catch ex As Exception
-            Dim ff As String = "ff"
         End Try
         Return False
     End Function
@@ -406,7 +404,6 @@ Partial Public Class CopieDB
             Application.DoEvents()
             Return True
         Catch ex As Exception
-            Dim ff As String = "ff"
         End Try
         Return False
     End Function
@@ -442,7 +439,6 @@ Partial Public Class CopieDB
             Application.DoEvents()
             Return True
         Catch ex As Exception
-            Dim ff As String = "ff"
         End Try
         Return False
     End Function
@@ -461,23 +457,22 @@ Partial Public Class CopieDB
             Reader = cmd.ExecuteReader
             Reader.Read()
             L_last_tstamp_NOAAJour = Reader("tstamp").ToString
-            L_last_amj_NOAAJour = CStr(Reader("amj").ToString)
+            L_last_amj_NOAAJour = Reader("amj").ToString
             Reader.Close()
 
             cmd = New OdbcCommand(req, db_D)
             Reader = cmd.ExecuteReader
             Reader.Read()
             D_last_tstamp_NOAAJour = Reader("tstamp").ToString
-            D_last_amj_NOAA_j = CStr(Reader("amj").ToString)
+            D_last_amj_NOAA_j = Reader("amj").ToString
             Reader.Close()
 
             D_LastTS_NOAAJour.Text = D_last_tstamp_NOAAJour
-            D_Last_amj_NOAAJour.Text = CStr(D_last_amj_NOAA_j).ToString
+            D_Last_amj_NOAAJour.Text = D_last_amj_NOAA_j
 
             Application.DoEvents()
             Return True
         Catch ex As Exception
-            Dim ff As String = "ff"
         End Try
         Return False
     End Function
@@ -495,23 +490,22 @@ Partial Public Class CopieDB
             Reader = cmd.ExecuteReader
             Reader.Read()
             L_last_tstamp_NOAAMois = Reader("tstamp").ToString
-            L_last_am_NOAAMois = CStr(Reader("am").ToString)
+            L_last_am_NOAAMois = Reader("am").ToString
             Reader.Close()
 
             cmd = New OdbcCommand(req, db_D)
             Reader = cmd.ExecuteReader
             Reader.Read()
             D_last_tstamp_NOAAMois = Reader("tstamp").ToString
-            D_last_am_NOAA_m = CStr(Reader("am").ToString)
+            D_last_am_NOAA_m = Reader("am").ToString
             Reader.Close()
 
             D_LastTS_NOAAMois.Text = D_last_tstamp_NOAAMois
-            D_Last_am_NOAAMois.Text = CStr(D_last_am_NOAA_m).ToString
+            D_Last_am_NOAAMois.Text = D_last_am_NOAA_m
 
             Application.DoEvents()
             Return True
         Catch ex As Exception
-            Dim ff As String = "ff"
         End Try
         Return False
     End Function
@@ -554,8 +548,7 @@ Partial Public Class CopieDB
     ''' </summary>
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         Try
-            Dim dd As DateTime = Now
-            Dim t As TimeSpan = dd - date2
+            Dim t As TimeSpan = Now - date2
             ' CInt rounds to the nearest integer, and exactly halfway rounds to even, so 2.5 s
             ' becomes 2.
             Dim s As Integer = CInt(t.TotalSeconds)

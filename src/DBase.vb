@@ -24,7 +24,6 @@ Module DBase
    ''' Returns True at once if already open; otherwise builds a fresh connection.
    ''' </summary>
    Public Function L_Connexion_DB() As Boolean
-      Dim Erreur As System.Exception = Nothing
       Try
          If db_L.State = ConnectionState.Open Then
             Return True
@@ -48,7 +47,7 @@ Module DBase
          ' Masking only matches when the string holds ";PWD=<password>;", that is, when L_pw is
          ' not empty. The log and the message show the masked string.
          log.Log(Now.ToString & "Connection KO, paramètres invalides" & vbCrLf & Strings.Replace(db_L.ConnectionString, ";PWD=" & L_pw & ";", ";PWD=****;") & vbCrLf & ex.ToString)
-         Dim Erreur0 As MsgBoxResult = MsgBox("Connection KO, paramètres locaux invalides" & vbCrLf & Strings.Replace(db_L.ConnectionString, ";PWD=" & L_pw & ";", ";PWD=****;") & vbCrLf & ex.ToString, MsgBoxStyle.Information, "OK")
+         MsgBox("Connection KO, paramètres locaux invalides" & vbCrLf & Strings.Replace(db_L.ConnectionString, ";PWD=" & L_pw & ";", ";PWD=****;") & vbCrLf & ex.ToString, MsgBoxStyle.Information, "OK")
          Return False
       End Try
    End Function
@@ -69,7 +68,6 @@ Module DBase
       Return returnString
    End Function
    Public Function D_Connexion_DB() As Boolean
-      Dim Erreur As System.Exception = Nothing
       Try
          If db_D.State = ConnectionState.Open Then
             Return True
@@ -95,7 +93,7 @@ Module DBase
          If essai_reconnect() Then
             Return True
          End If
-         Dim Erreur0 As MsgBoxResult = MsgBox("Connection KO, paramètres distants invalides" & vbCr & Strings.Replace(db_D.ConnectionString, ";PWD=" & D_pw & ";", ";PWD=****;") & vbCr & ex.ToString, MsgBoxStyle.Information, "OK")
+         MsgBox("Connection KO, paramètres distants invalides" & vbCr & Strings.Replace(db_D.ConnectionString, ";PWD=" & D_pw & ";", ";PWD=****;") & vbCr & ex.ToString, MsgBoxStyle.Information, "OK")
          db_D = Nothing
          Return False
       End Try

@@ -391,7 +391,6 @@ Module InsertionDonnees
         ' If the source connection cannot be made, this returns False before any query is sent.
         If DBase.L_Connexion_DB = False Then Return False
 
-        nr = -1
         ' The shared cmd is replaced by every Update_ call inside the loop. After the first row it
         ' no longer refers to this query's command, so the reader is reached only through dr.
         ' Reads run on db_L and writes on db_D, and the reader stays open while the writes run.
@@ -479,19 +478,15 @@ Module InsertionDonnees
 
                     End With
 
-                    Dim test As Boolean
-
                     ' Update_jour catches and logs its own failures and returns False. Its result
                     ' is not checked, so a failed upsert does not stop the loop. The Catch below
                     ' only receives errors raised while filling the record.
-                    test = Update_jour(DataRecord_Jour(nr))
+                    Update_jour(DataRecord_Jour(nr))
 
                 Catch ex As Exception
                     ' The sSQL logged here is the SELECT for the whole table, not the statement
                     ' for the failing row.
                     log.Log("Erreur enregistrement noaa_jour !!!" & vbCr & sSQL & vbCr & ex.ToString)
-
-                    Dim dd As String = "ff"
                 End Try
             End While
             dr.Close()
@@ -499,8 +494,6 @@ Module InsertionDonnees
             ' failed.
             Return True
         Catch ex As Exception
-
-            Dim dd As String = "ff"
         End Try
 
         ' Reached when ExecuteReader or Read throws. Nothing is logged on this path.
@@ -538,7 +531,7 @@ Module InsertionDonnees
                         .pluie = dr.Item("pluie").ToString
                         .max_rafale = dr.Item("max_rafale").ToString
                         .J_max_rafale = dr.Item("j_max_rafale").ToString
-                        .Dir_Dom = dr.Item("dir_dom").ToString.ToString
+                        .Dir_Dom = dr.Item("dir_dom").ToString
 
                         .vent = dr.Item("vent").ToString
                         .Moy_T = dr.Item("Moy_T").ToString
@@ -597,7 +590,7 @@ Module InsertionDonnees
                         ' vent_max, j_vent_max and energie_mois_w_m2 are stored in max_vent,
                         ' j_max_vent and energie_mois.
                         .max_vent = dr.Item("vent_max").ToString
-                        .j_max_vent = dr.Item("j_vent_max").ToString.ToString
+                        .j_max_vent = dr.Item("j_vent_max").ToString
                         .energie_mois = dr.Item("energie_mois_w_m2").ToString
 
 
@@ -611,16 +604,12 @@ Module InsertionDonnees
 
                     End With
 
-                    Dim test As Boolean
-
                     ' As in Lit_jour, Update_mois logs its own failures. The flag is not read, and
                     ' the next row is processed either way.
-                    test = Update_mois(DataRecord_Mois(nr))
+                    Update_mois(DataRecord_Mois(nr))
 
                 Catch ex As Exception
                     log.Log("Erreur enregistrement noaa_mois !!!" & vbCr & sSQL & vbCr & ex.ToString)
-
-                    Dim dd As String = "ff"
                 End Try
             End While
             dr.Close()
@@ -651,7 +640,6 @@ Module InsertionDonnees
         If DBase.L_Connexion_DB = False Then Return False
 
 
-        nr = -1
         cmd = New Odbc.OdbcCommand(sSQL, db_L)
 
         Try
@@ -664,8 +652,7 @@ Module InsertionDonnees
                     With Alldata_record(nr)
                         ' This keeps the source DateTime as text. Update_alldata builds the
                         ' destination datetime from tstamp.
-                        Dim Dstamp As String = dr.Item("datetime").ToString
-                        .alldata_Date = Dstamp
+                        .alldata_Date = dr.Item("datetime").ToString
                         .T = dr.Item("T").ToString
                         .Tmax = dr.Item("tmax").ToString
                         .Tmin = dr.Item("tmin").ToString
@@ -684,14 +671,12 @@ Module InsertionDonnees
 
                     End With
 
-                    Dim test As Boolean
                     ' Update_alldata logs its own failures, and the returned flag does not change
                     ' what happens to the next row.
-                    test = Update_alldata(Alldata_record(nr))
+                    Update_alldata(Alldata_record(nr))
 
                 Catch ex As Exception
                     log.Log("Erreur enregistrement alldata !!!" & vbCr & sSQL & vbCr & ex.ToString)
-                    Dim dd As String = "ff"
                 End Try
             End While
             dr.Close()
@@ -804,7 +789,6 @@ Module InsertionDonnees
             DBase.L_Connexion_DB()
         End If
 
-        nr = -1
         cmd = New Odbc.OdbcCommand(sSQL, db_L)
         Try
             Dim dr As Odbc.OdbcDataReader = cmd.ExecuteReader()
@@ -912,7 +896,6 @@ Module InsertionDonnees
 
                 Catch ex As Exception
                     log.Log("Erreur enregistrement data !!!" & vbCr & sSQL & vbCr & ex.ToString)
-                    Dim dd As String = "ff"
                     ' This stops the read at the first row that cannot be filled. The rows after
                     ' it in this result are not copied in this pass. Lit_jour, Lit_mois and
                     ' Lit_alldata log the row and continue instead.
@@ -1015,9 +998,7 @@ Module InsertionDonnees
             DBase.L_Connexion_DB()
         End If
 
-        nr = -1
         cmd = New Odbc.OdbcCommand(sSQL, db_L)
-        Dim test As Boolean
         Try
             Dim dr As Odbc.OdbcDataReader = cmd.ExecuteReader()
 
@@ -1113,7 +1094,7 @@ Module InsertionDonnees
 
                     ' Update_minimaxi logs a rejected row and returns False. The flag is not
                     ' checked here, and the loop continues.
-                    test = Update_minimaxi(Minimaxi_record(nr))
+                    Update_minimaxi(Minimaxi_record(nr))
 
                 Catch ex As Exception
                     log.Log("Erreur enregistrement minimaxi !!!" & vbCr & sSQL & vbCr & ex.ToString)

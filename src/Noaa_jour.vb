@@ -43,8 +43,7 @@ Public Module noaa_jour
 
             Return True
         Catch ex As Exception
-            Dim ff As String = "ff"
-            Dim reponse As MsgBoxResult = MsgBox("La table NOAA_jour  n'a pas pu être créée !!!" & vbCr & ex.ToString, vbCritical, "Erreur critique")
+            MsgBox("La table NOAA_jour  n'a pas pu être créée !!!" & vbCr & ex.ToString, vbCritical, "Erreur critique")
             log.Log(Now.ToString & "La table NOAA_Jour  n'a pas pu être créée !!!" & vbCr & ex.ToString)
             Return False
         End Try
@@ -127,7 +126,7 @@ Public Module noaa_jour
         ' block.
         ' The password goes in the environment, as for the data dump.
         startInfo.Arguments = "--no-defaults --comments=False --default-character-set=utf8 --max_allowed_packet=1G --host=" & QuoteArg(L_host) & " --extended-insert=true --user=" & QuoteArg(L_user) & _
-              " --quote-names=FALSE --create-options=FALSE --port=" & L_port & " " & (QuoteArg(L_db) & " noaa_jour")
+              " --quote-names=FALSE --create-options=FALSE --port=" & L_port & " " & QuoteArg(L_db) & " noaa_jour"
         startInfo.EnvironmentVariables("MYSQL_PWD") = L_pw
         startInfo.WindowStyle = ProcessWindowStyle.Minimized
         startInfo.FileName = pathCmd
@@ -194,7 +193,6 @@ Public Module noaa_jour
         ' aText(0) holds what comes before the first INSERT, including the dump's own table
         ' definition, and is skipped. With no INSERT at all, UBound is 0 and no row is loaded.
         aText = myText.Split(sep, StringSplitOptions.None)  ' aText contient les bloc d'insert 
-        Dim top As Integer = UBound(aText)
 
         Try
             Try ' en cas d'erreur dans update                 

@@ -44,10 +44,7 @@ Module alldata
             Create_Alldata = True
 
         Catch ex As Exception
-            Dim ff As String
-            ff = "ff"
-            Dim reponse As MsgBoxResult
-            reponse = MsgBox("La table alldata  n'a pas pu être créée !!!" & vbCr & ex.ToString, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Erreur critique")
+            MsgBox("La table alldata  n'a pas pu être créée !!!" & vbCr & ex.ToString, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Erreur critique")
             log.Log(Now.ToString & "La table alldata  n'a pas pu être créée !!!" & vbCr & ex.ToString)
             Create_Alldata = False
         End Try
@@ -174,8 +171,6 @@ Handles Bgw1.RunWorkerCompleted
         ' Splitting on INSERT drops the word itself. Part 0 holds everything before the first
         ' INSERT, including the dump's own CREATE TABLE, and it is never executed.
         Dim sParts() As String = str.Split(Separators, StringSplitOptions.None)
-        Dim nbl As Integer
-        nbl = UBound(sParts)
         Try
             D_Connexion_DB()
             If Not Create_Alldata() Then Throw New Exception("Create_Alldata")
@@ -199,11 +194,8 @@ Handles Bgw1.RunWorkerCompleted
                     ' Puts back the keyword removed by Split.
                     str = "INSERT " & sParts(i)
 
-                    Dim dd As String
-
-                    dd = "/*"
                     Dim pos As Integer
-                    pos = InStr(str, dd)
+                    pos = InStr(str, "/*")
                     If pos > 0 Then
                         str = str.Substring(0, pos - 1)
                     End If

@@ -110,8 +110,7 @@ Module data
             cmd.ExecuteNonQuery()
             Return True
         Catch ex As Exception
-            Dim ff As String = "ff"
-            Dim rp As MsgBoxResult = MsgBox("La table data  n'a pas pu être créée !!!" & Chr(13) & ex.ToString, MsgBoxStyle.Critical, "Erreur critique")
+            MsgBox("La table data  n'a pas pu être créée !!!" & Chr(13) & ex.ToString, MsgBoxStyle.Critical, "Erreur critique")
             log.Log(Now.ToString & "La table data  n'a pas pu être créée !!!" & Chr(13) & ex.ToString)
             Return False
         End Try
@@ -138,7 +137,7 @@ Module data
         fin_1 = True
         Application.DoEvents()
         ' Lance le programme demande
-        CopieDB.PB2.Image = Global.CopieDBNew.My.Resources.Resources.led_vert
+        CopieDB.PB2.Image = My.Resources.led_vert
         CopieDB.NouvelleTable("minimaxi")
     End Sub
     ''' <summary>
@@ -236,7 +235,6 @@ Module data
 
         Dim Separate As String() = New String() {"INSERT"}
         Dim Lignes = fichiersql.Split(Separate, StringSplitOptions.None)
-        Dim Nblignes As Integer = UBound(Lignes)
         Try
             D_Connexion_DB()
 
@@ -264,7 +262,6 @@ Module data
                     cmd.ExecuteNonQuery()
 
                     cmdSQl = "INSERT " & Lignes(i)
-                    P = 0
                     P = InStr(cmdSQl, "/*")
                     If P > 0 Then cmdSQl = cmdSQl.Substring(0, P - 1)
 

@@ -79,8 +79,7 @@ Module minimaxi
             cmd.ExecuteNonQuery()
             Return True
         Catch ex As Exception
-            Dim ff As String = "ff"
-            Dim rp As MsgBoxResult = MsgBox("La table minimaxi  n'a pas pu être créée !!!" & Chr(13) & ex.ToString, MsgBoxStyle.Critical, "Erreur critique")
+            MsgBox("La table minimaxi  n'a pas pu être créée !!!" & Chr(13) & ex.ToString, MsgBoxStyle.Critical, "Erreur critique")
             log.Log(Now.ToString & "La table minimaxi  n'a pas pu être créée !!!" & Chr(13) & ex.ToString)
             Return False
         End Try
@@ -215,7 +214,6 @@ Module minimaxi
                     cmd.ExecuteNonQuery()
 
                     cmdSQl = "INSERT " & Lignes(i)
-                    P = 0
                     P = InStr(cmdSQl, "/*")
                     If P > 0 Then cmdSQl = cmdSQl.Substring(0, P - 1)
 

@@ -96,8 +96,7 @@ Public Module Noaa_mois
             cmd.ExecuteNonQuery()
 
         Catch ex As Exception
-            Dim ff As String = "ff"
-            Dim reponse As MsgBoxResult = MsgBox("La table NOAA_Mois  n'a pas pu être créée !!!" & vbCr & ex.ToString, vbCritical, "Erreur critique")
+            MsgBox("La table NOAA_Mois  n'a pas pu être créée !!!" & vbCr & ex.ToString, vbCritical, "Erreur critique")
             log.Log(Now.ToString & "La table NOAA_Mois  n'a pas pu être créée !!!" & vbCr & ex.ToString)
             Return False
         End Try
@@ -168,7 +167,7 @@ Public Module Noaa_mois
         ' it splits on INSERT.
         ' The password goes in the environment, as for the data dump.
         startInfo.Arguments = "--no-defaults --comments=False --default-character-set=utf8 --max_allowed_packet=1G --host=" & QuoteArg(L_host) & " --extended-insert=true --user=" & QuoteArg(L_user) & _
-              " --quote-names=FALSE --create-options=FALSE --port=" & L_port & " " & (QuoteArg(L_db) & " noaa_mois")
+              " --quote-names=FALSE --create-options=FALSE --port=" & L_port & " " & QuoteArg(L_db) & " noaa_mois"
         startInfo.EnvironmentVariables("MYSQL_PWD") = L_pw
         startInfo.WindowStyle = ProcessWindowStyle.Minimized
         startInfo.FileName = pathCmd
@@ -235,7 +234,6 @@ Public Module Noaa_mois
         ' The piece before the first INSERT is never replayed. An empty dump gives UBound 0 and an
         ' empty table.
         aText = myText.Split(sep, StringSplitOptions.None)  ' aText contient les bloc d'insert 
-        Dim top As Integer = UBound(aText)
 
         Try
             Try ' en cas d'erreur dans update
