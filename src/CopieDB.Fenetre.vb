@@ -17,7 +17,7 @@ Partial Public Class CopieDB
         NotifyIcon2.Dispose()
         ' A failure to remove the tray icon is ignored so the exit continues.
         Try
-            Shell_NotifyIcon(2, IconeT)
+            Shell_NotifyIcon(SUPPRIME, IconeT)
         Catch ex As Exception
         End Try
         Application.Exit()

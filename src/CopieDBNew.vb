@@ -298,7 +298,7 @@ Partial Public Class CopieDB
                 Try
                     ' Removes the tray icon explicitly, so no stale icon remains after the forced
                     ' End.
-                    Shell_NotifyIcon(2, IconeT)
+                    Shell_NotifyIcon(SUPPRIME, IconeT)
                 Catch ex1 As Exception
                 End Try
                 Application.Exit()

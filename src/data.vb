@@ -110,8 +110,8 @@ Module data
             cmd.ExecuteNonQuery()
             Return True
         Catch ex As Exception
-            MsgBox("La table data  n'a pas pu être créée !!!" & Chr(13) & ex.ToString, MsgBoxStyle.Critical, "Erreur critique")
-            log.Log(Now.ToString & "La table data  n'a pas pu être créée !!!" & Chr(13) & ex.ToString)
+            MsgBox("La table data  n'a pas pu être créée !!!" & vbCr & ex.ToString, MsgBoxStyle.Critical, "Erreur critique")
+            log.Log(Now.ToString & "La table data  n'a pas pu être créée !!!" & vbCr & ex.ToString)
             Return False
         End Try
     End Function
@@ -194,7 +194,7 @@ Module data
             proc.WaitForExit()
             If proc.ExitCode <> 0 Then Throw New Exception(proc.StandardError.ReadToEnd())
         Catch ex As Exception
-            log.Log("Erreur chargement iniial data !!!" & Chr(13) & ex.ToString)
+            log.Log("Erreur chargement iniial data !!!" & vbCr & ex.ToString)
 
             ff = "a"
             erreur = ex
@@ -272,7 +272,7 @@ Module data
                     cmd = New Odbc.OdbcCommand(cmdSQl, db_D)
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
-                    log.Log("Erreur chargement initial data !!!" & Chr(13) & ex.ToString)
+                    log.Log("Erreur chargement initial data !!!" & vbCr & ex.ToString)
                 End Try
                 GC.Collect()
             Next
@@ -292,7 +292,7 @@ Module data
             cmd.ExecuteNonQuery()
 
         Catch ex As Exception
-            log.Log("Erreur chargement initial data !!!" & Chr(13) & ex.ToString)
+            log.Log("Erreur chargement initial data !!!" & vbCr & ex.ToString)
             Throw
         Finally
             ' The reader and the connection are closed whether or not the import failed.

@@ -29,7 +29,7 @@ Module Fonctions
     ''' </summary>
     Function TestConfig(MonParam As String, MonParamx As String) As Boolean
         If MonParam = "" Then
-            Dim MsgBoxText As String = "Le paramètre " & Chr(13) & MonParamx & " n'est pas défini "
+            Dim MsgBoxText As String = "Le paramètre " & vbCr & MonParamx & " n'est pas défini "
             Dim MsgBoxTitle As String = "Erreur Configuration"
             Dim MsgBoxButtons As MessageBoxButtons = MessageBoxButtons.OK
             Dim MsgBoxIcon As MessageBoxIcon = MessageBoxIcon.Error

@@ -79,8 +79,8 @@ Module minimaxi
             cmd.ExecuteNonQuery()
             Return True
         Catch ex As Exception
-            MsgBox("La table minimaxi  n'a pas pu être créée !!!" & Chr(13) & ex.ToString, MsgBoxStyle.Critical, "Erreur critique")
-            log.Log(Now.ToString & "La table minimaxi  n'a pas pu être créée !!!" & Chr(13) & ex.ToString)
+            MsgBox("La table minimaxi  n'a pas pu être créée !!!" & vbCr & ex.ToString, MsgBoxStyle.Critical, "Erreur critique")
+            log.Log(Now.ToString & "La table minimaxi  n'a pas pu être créée !!!" & vbCr & ex.ToString)
             Return False
         End Try
     End Function
@@ -157,7 +157,7 @@ Module minimaxi
             proc.WaitForExit()
             If proc.ExitCode <> 0 Then Throw New Exception(proc.StandardError.ReadToEnd())
         Catch ex As Exception
-            log.Log("Erreur chargement initial minimaxi !!!" & Chr(13) & ex.ToString)
+            log.Log("Erreur chargement initial minimaxi !!!" & vbCr & ex.ToString)
             ff = "a"
             erreur = ex
         End Try
@@ -224,7 +224,7 @@ Module minimaxi
                     cmd = New Odbc.OdbcCommand(cmdSQl, db_D)
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
-                    log.Log("Erreur chargement initial minimaxi !!!" & Chr(13) & ex.ToString)
+                    log.Log("Erreur chargement initial minimaxi !!!" & vbCr & ex.ToString)
                 End Try
                 GC.Collect()
             Next
@@ -237,7 +237,7 @@ Module minimaxi
             cmd = New Odbc.OdbcCommand(cmdSQl, db_D)
             cmd.ExecuteNonQuery()
         Catch ex As Exception
-            log.Log("Erreur chargement initial minimaxi !!!" & Chr(13) & ex.ToString)
+            log.Log("Erreur chargement initial minimaxi !!!" & vbCr & ex.ToString)
             Throw
         Finally
             ' The reader and the connection are closed whether or not the import failed.
